@@ -1,0 +1,172 @@
+Imports System.Xml.XPath
+Imports System.IO
+Imports System.Math
+Imports System.Drawing.Printing
+Imports WMPLib
+Partial Public Class Main
+    Inherits System.Windows.Forms.Form
+
+    Public Structure EXTENSIONS
+        Dim Altimeter As String()
+        Dim Variometer As Single
+        Dim Course As Integer
+        Dim GroundSpeed As Integer
+        Dim VerticalSpeed As Single
+        Dim FlightTime As Long
+        Dim Voltage As Double
+        Dim Current As Double
+        Dim Capacity As Integer
+        Dim RCQuality As Integer
+        Dim RCRSSI As Integer
+        Dim Compass As Integer()
+        Dim NickAngle As String
+        Dim RollAngle As String
+        Dim MagnetField As String
+        Dim MagnetInclination As Integer()
+        Dim MotorCurrent As Short()
+        Dim BL_Temperature As Short()
+        Dim AvailableMotorPower As Short
+        Dim FC_I2C_ErrorCounter As String
+        Dim AnalogInputs As String()
+        Dim NCFlag As String
+        Dim [Servo] As Short()
+        Dim WP As String()
+        Dim FCFlags2 As String()
+        Dim ErrorCode As String
+        Dim TargetBearing As String
+        Dim TargetDistance As String
+        Dim RCSticks As String()
+        Dim GPSSticks As String()
+    End Structure
+
+    Public Structure _LOGDIR
+        Dim dir As String
+        Dim logfile As String()
+    End Structure
+
+    Public Structure _TRKPT
+        Dim lat As String
+        Dim lon As String
+        Dim ele As Double
+        Dim time As DateTime
+        Dim sat As Integer
+        Dim ext As EXTENSIONS
+    End Structure
+    Public Structure _TRKSEG
+        Dim trkpt() As _TRKPT
+    End Structure
+    ''' <summary>
+    ''' Holds one track with a single segment. Every point lives in trk.trkseg.trkpt.
+    ''' </summary>
+    Public Structure _GPX
+        Dim creator As String
+        Dim version As String
+        Dim metatata As _METADATA
+        Dim trk As _TRK
+    End Structure
+    Public Structure _METADATA
+        Dim link As String
+        Dim text As String
+        Dim desc As String
+    End Structure
+    Public Structure _TRK
+        Dim name As String
+        Dim trkseg As _TRKSEG
+    End Structure
+    Public Structure garray
+        Dim _garray() As String
+    End Structure
+
+    ''' <summary>
+    ''' Builds a name for the next output file that does not already exist in fpath. fpath is joined
+    ''' to the name with no separator, so it must end with one.
+    ''' </summary>
+    Private Function GetNextFileName(ByVal fpath As String, ByVal filename As String) As String
+        ' Names shaped like GPS00042.GPX advance the number instead: GPS00043.GPX, or the first
+        ' higher free number, padded to five digits.
+        If filename.Length = 12 Then 'GPS00000.GPX
+            ' The extension checks are case-sensitive, so "gps00042.gpx" gets a suffix instead.
+            If Path.GetExtension(filename) = ".GPX" Then
+                If IsNumeric(filename.Replace("GPS", "").Replace(".GPX", "")) = True Then
+                    Dim num As Integer = CInt(filename.Replace("GPS", "").Replace(".GPX", ""))
+                    While True
+                        num += 1
+                        If File.Exists(fpath & "GPS" & Format(num, "00000") & ".GPX") = False Then Return "GPS" & Format(num, "00000") & ".GPX"
+                    End While
+                End If
+            ElseIf Path.GetExtension(filename) = ".KML" Then
+                If IsNumeric(filename.Replace("GPS", "").Replace(".KML", "")) = True Then
+                    Dim num As Integer = CInt(filename.Replace("GPS", "").Replace(".KML", ""))
+                    While True
+                        num += 1
+                        If File.Exists(fpath & "GPS" & Format(num, "00000") & ".KML") = False Then Return "GPS" & Format(num, "00000") & ".KML"
+                    End While
+                End If
+            End If
+        End If
+        ' Any other name gets "_1", "_2", … until one is free: "track.GPX" becomes "track_1.GPX".
+        If Path.GetExtension(filename) = ".GPX" Then
+            Dim num1 As Integer
+            While True
+                num1 += 1
+                If File.Exists(fpath & Path.GetFileNameWithoutExtension(filename) & "_" & num1 & ".GPX") = False Then Return Path.GetFileNameWithoutExtension(filename) & "_" & num1 & ".GPX"
+            End While
+        Else
+            Dim num1 As Integer
+            While True
+                num1 += 1
+                If File.Exists(fpath & Path.GetFileNameWithoutExtension(filename) & "_" & num1 & Path.GetExtension(filename)) = False Then Return Path.GetFileNameWithoutExtension(filename) & "_" & num1 & Path.GetExtension(filename)
+            End While
+        End If
+        Return Nothing
+    End Function
+
+    Private Sub TimerResetStatusText_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerResetStatusText.Tick
+        ' One-shot: the timer turns itself off after restoring the status bar.
+        TimerResetStatusText.Enabled = False
+        tsPb.Visible = False
+        ' A non-empty cmdline marks a file opened from the command line.
+        If cmdline = "" Then
+            tslblStatus.Text = CurrentGPXFile
+        Else
+            tslblStatus.Text = "(External file) " & CurrentGPXFile
+        End If
+    End Sub
+
+    Private Sub ImportConfigToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ImportConfigToolStripMenuItem.Click
+        ' Only pre-filled when empty, so later imports start at the last chosen file.
+        If ImportSettingsFileDialog.FileName = "" Then ImportSettingsFileDialog.FileName = Application.StartupPath & "\MK_GPXTool.ini"
+        Select Case ImportSettingsFileDialog.ShowDialog(Me)
+            Case Windows.Forms.DialogResult.OK
+                LoadConfig(0, ImportSettingsFileDialog.FileName)
+        End Select
+    End Sub
+
+    Private Sub tsddbConfig_DropDownItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles tsddbConfig.DropDownItemClicked
+        ' Picking the configuration already active does nothing, so nothing is saved or reloaded.
+        If CurrentSetting = e.ClickedItem.Tag Then Exit Sub
+        For Each objItem As Object In tsddbConfig.DropDownItems
+            If objItem.Tag = e.ClickedItem.Tag Then
+                objItem.Checked = True
+            Else
+                objItem.Checked = False
+            End If
+        Next
+        ' Tag is the zero-based configuration index. The button shows it one-based, so Tag 0 reads
+        ' "Config 1".
+        ClearAllViews(True)
+        tsddbConfig.Text = "Config " & e.ClickedItem.Tag + 1
+        ' Must run before CurrentSetting is updated, so the outgoing settings are saved under
+        ' their old index.
+        SaveConfig(CurrentSetting)
+        LoadConfig(e.ClickedItem.Tag, "")
+        CurrentSetting = e.ClickedItem.Tag
+    End Sub
+
+    Private Sub Main_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Stops the OSD and playback timers so they do not keep firing after the main window
+        ' closes.
+        VirtualOSD.Timer1.Enabled = False
+        Player.TimerPlayer.Enabled = False
+    End Sub
+End Class
