@@ -1,6 +1,6 @@
 Public Class GraphValues
     Public Index As Integer
-    Private Sub OK_Button_Click() Handles OK_Button.Click
+    Friend Sub OK_Button_Click() Handles OK_Button.Click
         Me.DialogResult = Windows.Forms.DialogResult.OK
         ' Indexes 0 to 9 are graph views; 10 is the flag view, which has no name or menu entry.
         If Index < 10 Then

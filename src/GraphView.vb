@@ -539,7 +539,7 @@ Public Class GraphView
                 i2 = i + 1 + xOffset - firstSeg
                 i1 *= (Tx / 10)
                 i2 *= (Tx / 10)
-                g.DrawLine(P, i1, lastHeight, i2, Math.Round(d))
+                g.DrawLine(P, i1, lastHeight, i2, CInt(Math.Round(d)))
                 lastHeight = Math.Round(d)
             Next
         Next
@@ -637,6 +637,21 @@ Public Class GraphView
     '######################################################################################
     '############################### draw XY ##############################################
     '######################################################################################
+    Private Sub pbGraph_MouseDown(sender As Object, e As MouseEventArgs)
+        If Main.MKGPX.trk.trkseg.trkpt Is Nothing Then Exit Sub
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+            xyMoveLast = e.Location
+            ' Inverse of the curve's x formula: x = (i + xOffset - firstSeg) * (Tx / 10).
+            Dim i As Long = CLng(Math.Round(e.X / (Tx / 10) - xOffset + firstSeg))
+            If i < firstSeg Then i = firstSeg
+            If i > lastSeg Then i = lastSeg
+            Main.SyncTime(Me) = i
+        ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
+            ToolStrip1.Visible = False
+            ResetGraph(True, True, True)
+        End If
+    End Sub
+
     Private Sub pbGraph_MouseUp(sender As Object, e As MouseEventArgs) Handles pbGraph.MouseUp
         If Main.MKGPX.trk.trkseg.trkpt Is Nothing Then Exit Sub
         If e.Button = Windows.Forms.MouseButtons.Left Then
@@ -782,9 +797,8 @@ Public Class GraphView
     End Sub
 
     Sub SyncTime()
-        ' The player position is converted to Long and used as a point index, clamped to the drawn
-        ' range.
-        Dim i As Long = Main.AxWindowsMediaPlayer1.Ctlcontrols.currentPosition
+        ' The common time is the point index, clamped to the drawn range.
+        Dim i As Long = Main.SyncTime(Me)
         If i < firstSeg Then i = firstSeg
         If i > lastSeg Then i = lastSeg
         ' The 35 px (7*5) puts the marker at the graph's left edge in form coordinates, past the

@@ -305,6 +305,19 @@ Public Class GraphViewFlags
         pbT.Image = Nothing
         pbGraph.Image = Nothing
     End Sub
+    Private Sub pbGraph_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If Main.MKGPX.trk.trkseg.trkpt Is Nothing Then Exit Sub
+        If e.Button = MouseButtons.Left Then
+            xyMoveLast = e.Location
+            ' Point i fills the cell from Tx * (i - firstSeg) to the next Tx pixels.
+            Dim i As Long = CLng(Math.Floor(e.X / Tx)) + firstSeg
+            If i < firstSeg Then i = firstSeg
+            If i > lastSeg Then i = lastSeg
+            Main.SyncTime(Me) = i
+        ElseIf e.Button = MouseButtons.Right Then
+            ResetGraph(True, True, True)
+        End If
+    End Sub
     Private Sub pbGraph_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pbGraph.MouseUp
         If Main.MKGPX.trk.trkseg.trkpt Is Nothing Then Exit Sub
         If e.Button = Windows.Forms.MouseButtons.Left Then
@@ -376,7 +389,7 @@ Public Class GraphViewFlags
     Public Sub SyncTime()
         Dim Selection As Long
         If Main.MKGPX.trk.trkseg.trkpt Is Nothing Then Exit Sub
-        Selection = Main(Me)
+        Selection = Main.SyncTime(Me)
         ' Center of the selected point's cell. With Tx = 7 and Selection = firstSeg + 10, this is
         ' 3.5 + 70 = 73.5, stored as 74.
         Dim pos As Long = (Tx / 2) + ((Selection - firstSeg) * Tx)

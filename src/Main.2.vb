@@ -126,10 +126,10 @@ Partial Public Class Main
                 End If
 
                 Map.zoom = value(4)
-                ' A zoom of 0 means automatic zoom, shown as "Zoom(Auto)". Any other value n is
-                ' shown as "Zoom(n)".
+                ' A zoom of 0 means automatic zoom, shown as "&Zoom(Auto)" as UpdateMap expects. Any
+                ' other value n is shown as "Zoom(n)".
                 If value(4) = 0 Then
-                    Map.tsbZoom.Text = "Zoom(Auto)"
+                    Map.tsbZoom.Text = "&Zoom(Auto)"
                 Else
                     Map.tsbZoom.Text = "Zoom(" & value(4) & ")"
                 End If
@@ -149,5 +149,128 @@ Partial Public Class Main
             End With
         End Set
     End Property
+
+    ''' <summary>
+    ''' Reads what SaveConfig writes for Setting, or File when it is not "", and applies it. Without
+    ''' such a file every grid value, the default graph values and a visible map path are used.
+    ''' </summary>
+    Private Sub LoadConfig(ByVal Setting As Integer, ByVal File As String)
+        Dim sFncLetter As String = "_" & (Setting + 1)
+        If Setting = 0 Then sFncLetter = ""
+        If File = "" Then File = Application.StartupPath & "\MK_GPXTool" & sFncLetter & ".ini"
+        If Not IO.File.Exists(File) Then
+            GridViewValues.lwAvail.Items.Clear()
+            GridViewValues.lwSel.Items.Clear()
+            GridViewValues.InitValues()
+            For i As Integer = 0 To 10
+                _graphValues(i).btnDefault_Click(Me, Nothing)
+            Next
+            MapSettings = {"0", "0", "4", "0", "0", "0", "False", "False", "False", "255", "255", "0", "0", "255", "255", "255", "255"}
+            Exit Sub
+        End If
+        Try
+            For Each line As String In IO.File.ReadAllLines(File)
+                If line.IndexOf("=") < 0 Then Continue For
+                Dim key As String = line.Substring(0, line.IndexOf("="))
+                Dim value As String = line.Substring(line.IndexOf("=") + 1)
+                Dim v() As String = value.Split(",")
+                Select Case key
+                    Case "LogsDirectory"
+                        FBDlog.SelectedPath = value
+                        If value <> "" And IO.Directory.Exists(value) Then
+                            ParseLogDir(value)
+                            UpdateTVLog()
+                        End If
+                    Case "GridViewValues"
+                        GridViewValues.lwSel.Items.Clear()
+                        GridViewValues.lwAvail.Items.Clear()
+                        For i As Integer = 0 To DataValueNames.Length - 1
+                            If Array.IndexOf(v, i.ToString) < 0 Then GridViewValues.lwAvail.Items.Add(i.ToString, DataValueNames(i), i)
+                        Next
+                        For Each name As String In v
+                            If name <> "" Then GridViewValues.lwSel.Items.Add(name, DataValueNames(name), CInt(name))
+                        Next
+                    Case "MKToolWindowX/Y/W/H"
+                        MKToolPos = New Point(v(0), v(1))
+                        MKToolSiz = New Size(v(2), v(3))
+                        If MKToolSiz.Width > 0 Then Me.Bounds = New Rectangle(MKToolPos, MKToolSiz)
+                    Case "MKGridWindowX/Y/W/H/VIS"
+                        MKGridPos = New Point(v(0), v(1))
+                        MKGridSiz = New Size(v(2), v(3))
+                        ApplyWindowConfig(GridView, v)
+                    Case "MKOSDWindowX/Y/W/H/VIS"
+                        MKOSDPos = New Point(v(0), v(1))
+                        MKOSDSiz = New Size(v(2), v(3))
+                        ApplyWindowConfig(VirtualOSD, v)
+                    Case "MKCourseWindowX/Y/W/H/VIS"
+                        MKCoursePos = New Point(v(0), v(1))
+                        MKCourseSiz = New Size(v(2), v(3))
+                        ApplyWindowConfig(Map, v)
+                    Case "MKCourseSettings"
+                        MapSettings = v
+                    Case "MKPlayerWindowX/Y/VIS"
+                        MKPlayerPos = New Point(v(0), v(1))
+                        Player.Location = New Point(v(0), v(1))
+                        Player.Visible = (v(2) = 0)
+                    Case "MKGraphFlagsWindowX/Y/W/H/VIS"
+                        MKGraphPos(10) = New Point(v(0), v(1))
+                        MKGraphSiz(10) = New Size(v(2), v(3))
+                        ApplyWindowConfig(GraphViewFlags, v)
+                    Case "MKGraphFlagsValues"
+                        _graphValues(10).ClearItems()
+                        For Each name As String In GraphFlagsNames
+                            If Array.IndexOf(v, name) < 0 Then _graphValues(10).lwAvail.Items.Add(name, name, 0)
+                        Next
+                        For Each name As String In v
+                            If name <> "" Then _graphValues(10).lwSel.Items.Add(name, name, 0)
+                        Next
+                    Case "MKGraphNames"
+                        ' "§§" stands for a comma inside a name.
+                        For i As Integer = 0 To Math.Min(v.Length, 10) - 1
+                            _graphValues(i).txtGraphName.Text = v(i).Replace("§§", ",")
+                            _graphValues(i).OK_Button_Click()
+                        Next
+                    Case "UNIT(0=RAW/1=METRIC/2=INCH)"
+                        If value = 0 Then RAWToolStripMenuItem_Click(Me, Nothing)
+                        If value = 1 Then METRICToolStripMenuItem_Click(Me, Nothing)
+                        If value = 2 Then INCHToolStripMenuItem_Click(Me, Nothing)
+                    Case "BorderlesGraphs"
+                        BorderlessGraphViewsToolStripMenuItem.Checked = CBool(value)
+                        BorderlessGraphViewsToolStripMenuItem_Click(Me, Nothing)
+                    Case "AutoCopyLogs"
+                        If CBool(value) <> AutoMoveNewLogsToolStripMenuItem.Checked Then AutoMoveNewLogsToolStripMenuItem_Click(Me, Nothing)
+                    Case Else
+                        ' MKGraphWindow<n>X/Y/W/H/VIS/SMOOTH and MKGraphValues<n>, n = 1 to 10
+                        If key.StartsWith("MKGraphWindow") Then
+                            Dim i As Integer = CInt(key.Substring(13, key.IndexOf("X/") - 13)) - 1
+                            MKGraphPos(i) = New Point(v(0), v(1))
+                            MKGraphSiz(i) = New Size(v(2), v(3))
+                            _graphValues(i).cbSmoothing.Checked = (v(5) = 0)
+                            ApplyWindowConfig(_graphView(i), v)
+                        ElseIf key.StartsWith("MKGraphValues") Then
+                            Dim i As Integer = CInt(key.Substring(13)) - 1
+                            _graphValues(i).ClearItems()
+                            For j As Integer = 0 To GraphValuesNames.Length - 1
+                                If Array.IndexOf(v, j.ToString) < 0 Then _graphValues(i).lwAvail.Items.Add(j.ToString, GraphValuesNames(j), j)
+                            Next
+                            For Each name As String In v
+                                If name <> "" Then _graphValues(i).lwSel.Items.Add(name, GraphValuesNames(name), CInt(name))
+                            Next
+                        End If
+                End Select
+            Next
+        Catch ex As Exception
+            MsgBox("Error reading configuration:" & vbNewLine & ex.Message, MsgBoxStyle.Critical)
+        End Try
+        UpdateOpenGraphsIndicator()
+    End Sub
+
+    ''' <summary>
+    ''' Position, size and visibility from a X/Y/W/H/VIS line; VIS 0 means shown.
+    ''' </summary>
+    Private Sub ApplyWindowConfig(ByVal frm As Form, ByVal v() As String)
+        If v(2) > 0 And v(3) > 0 Then frm.Bounds = New Rectangle(v(0), v(1), v(2), v(3))
+        frm.Visible = (v(4) = 0)
+    End Sub
 #End Region
 End Class

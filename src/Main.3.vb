@@ -41,6 +41,27 @@ Partial Public Class Main
         End Set
     End Property
 
+    Private Sub Main_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        isLoading = True
+        ' Graph views 0 to 9 and their value pickers; picker 10 belongs to the status flags graph.
+        For i As Integer = 0 To 9
+            _graphView(i) = New GraphView
+            _graphView(i).Index = i
+        Next
+        For i As Integer = 0 To 10
+            _graphValues(i) = New GraphValues
+            _graphValues(i).Index = i
+        Next
+        LoadConfig(0, "")
+        Map.LoadCustomIcon()
+        isLoading = False
+        ' A log named on the command line is opened at once and marked as external.
+        If My.Application.CommandLineArgs.Count > 0 AndAlso IO.File.Exists(My.Application.CommandLineArgs(0)) Then
+            LoadGPXFile(My.Application.CommandLineArgs(0))
+            cmdline = My.Application.CommandLineArgs(0)
+        End If
+    End Sub
+
     'Speichern der Toolposition
     Private Sub Main_Move(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Move, Me.Resize
         ' Bounds are not recorded while hidden or minimized, so the last normal position is kept.

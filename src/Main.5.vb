@@ -20,6 +20,16 @@ Partial Public Class Main
             End If
         End If
     End Sub
+    Private Sub TVLog_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TVLog.AfterSelect
+        ' Rebuilding the tree selects nodes on its own, which must not open anything.
+        If isUpdatingTV Then Exit Sub
+        ' Day nodes are named after their folder, log nodes after the log's full path.
+        If e.Node.Level = 2 Then
+            ShowTimesOfDir(e.Node.Name)
+        ElseIf e.Node.Level = 3 And e.Node.Name <> "NOGPX" Then
+            LoadGPXFile(e.Node.Name)
+        End If
+    End Sub
     Private Sub ParseLogDir(ByVal path As String)
         lastname = ""
         ' Disabled while scanning so the status text is not reset mid-scan.
@@ -72,7 +82,7 @@ Partial Public Class Main
     End Sub
     Private Function IsDateDir(ByVal dirname As String) As Boolean
         'only interested in the last dirname:
-        dirname = dirname.Substring(dirname.LastIndexOf("\") + 1)
+        dirname = dirname.Substring(Math.Max(dirname.LastIndexOf("\"), dirname.LastIndexOf("/")) + 1)
         If dirname.Length <> 8 Then Return False
         ' Turns yyyyMMdd into yyyy-MM-dd so IsDate can check that it is a real calendar date.
         dirname = dirname.Substring(0, 4) & "-" & dirname.Substring(4, 2) & "-" & dirname.Substring(6, 2)

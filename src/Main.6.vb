@@ -3,7 +3,7 @@ Imports System.IO
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
-    Private Sub tsbOSD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbOSD.Click
+    Private Sub tsbOSD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbOSD.Click, OpenOSDToolStripMenuItem.Click
         ' Setting TopMost to True and then False brings the window to the front without keeping it
         ' on top.
         VirtualOSD.Visible = True
@@ -12,7 +12,7 @@ Partial Public Class Main
         OSD.Visible = True
         OSD.TopMost = True
         OSD.TopMost = False
-        OSD.UpdateOSD(VirtualOSD.ProgressBar1.Value)
+        OSD.UpdateOSD(SyncTime(Me))
     End Sub
 
     Private Sub CloseAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseAllToolStripMenuItem.Click
@@ -238,6 +238,51 @@ Partial Public Class Main
                 _graphView(i).FormBorderStyle = FormBorderStyle.Sizable
             Next
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Shows the loaded log's statistics again and redraws the open views, e.g. in a new unit.
+    ''' </summary>
+    Public Sub UpdateGPXData()
+        If MKGPX.trk.trkseg.trkpt Is Nothing Then Exit Sub
+        ShowGPXData()
+        UpdateViews()
+    End Sub
+
+    Private Sub LoadGPXFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadGPXFileToolStripMenuItem.Click
+        If OpenGPXFileDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then LoadGPXFile(OpenGPXFileDialog.FileName)
+    End Sub
+
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
+        MsgBox(My.Application.Info.Title & " " & My.Application.Info.Version.ToString & vbNewLine & vbNewLine & "Latest supported firmware: " & LatestFirmwareSupp, MsgBoxStyle.Information, "About")
+    End Sub
+
+    Private Sub ShowGridViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowGridViewToolStripMenuItem.Click, tsbOpenGridView.Click
+        ' A hidden grid is not kept up to date, so it is filled when it is shown.
+        If Not GridView.Visible Then
+            GridView.Visible = True
+            GridView.UpdateGrid()
+        End If
+        GridView.TopMost = True
+        GridView.TopMost = False
+    End Sub
+
+    ''' <summary>
+    ''' Both graph view menus: the item's Tag is the index of the graph view to open.
+    ''' </summary>
+    Private Sub OpenGraphView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemGW1.Click, ToolStripMenuItemGW2.Click, ToolStripMenuItemGW3.Click, ToolStripMenuItemGW4.Click, ToolStripMenuItemGW5.Click, ToolStripMenuItemGW6.Click, ToolStripMenuItemGW7.Click, ToolStripMenuItemGW8.Click, ToolStripMenuItemGW9.Click, ToolStripMenuItemGW10.Click, ToolStripMenuItem1.Click, ToolStripMenuItem2.Click, ToolStripMenuItem3.Click, ToolStripMenuItem4.Click, ToolStripMenuItem5.Click, ToolStripMenuItem6.Click, ToolStripMenuItem7.Click, ToolStripMenuItem8.Click, ToolStripMenuItem9.Click, ToolStripMenuItem10.Click
+        Dim i As Integer = CInt(sender.Tag)
+        If Not _graphView(i).Visible And MKGraphSiz(i).Width > 0 Then
+            _graphView(i).Bounds = New Rectangle(MKGraphPos(i), MKGraphSiz(i))
+        End If
+        _graphView(i).Visible = True
+        _graphView(i).TopMost = True
+        _graphView(i).TopMost = False
+        UpdateOpenGraphsIndicator()
+    End Sub
+
+    Private Sub tsbOpenGraphView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbOpenGraphView.Click
+        GraphViewsMst.Show(ToolStrip1, New Point(tsbOpenGraphView.Bounds.Left, tsbOpenGraphView.Bounds.Bottom))
     End Sub
 
     Private Sub UpdateViews()

@@ -121,6 +121,136 @@ Partial Public Class Main
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Reads a flight log into MKGPX, one _TRKPT per trkpt, shows its statistics, redraws the open
+    ''' views and sets the common time to the first point. A point that can't be read is left out
+    ''' and its GPS time goes to ProblemAt; a log that breaks off keeps the points before the break.
+    ''' </summary>
+    Public Sub LoadGPXFile(ByVal file As String)
+        isLoading = True
+        ClearAllViews(False)
+        GridView.firstselected = 0
+        GridView.lastselected = 0
+        TimerResetStatusText.Enabled = False
+        tslblStatus.ForeColor = SystemColors.ControlText
+        tslblStatus.Text = "Loading " & file
+        CurrentGPXFile = file
+        BadGPXFile = False
+        corruptGPXLoaded = False
+        ProblemAt = {""}
+        MKGPX = New _GPX
+        Dim points As New List(Of _TRKPT)
+        Dim problems As New List(Of String)
+        Try
+            Dim text As String = IO.File.ReadAllText(file)
+            Dim doc As XPathDocument
+            Try
+                doc = New XPathDocument(New StringReader(text))
+            Catch ex As Xml.XmlException
+                ' The logger lost power: the file ends inside a point. Everything up to the last
+                ' complete point is read.
+                If text.LastIndexOf("</trkpt>") < 0 Then Throw
+                corruptGPXLoaded = True
+                text = text.Substring(0, text.LastIndexOf("</trkpt>") + 8) & "</trkseg></trk></gpx>"
+                doc = New XPathDocument(New StringReader(text))
+            End Try
+            Dim gpx As XPathNavigator = doc.CreateNavigator.SelectSingleNode("*[local-name()='gpx']")
+            MKGPX.creator = gpx.GetAttribute("creator", "")
+            MKGPX.version = gpx.GetAttribute("version", "")
+            MKGPX.metatata.desc = GPXValue(gpx, "*[local-name()='metadata']/*[local-name()='desc']")
+            For Each trkpt As XPathNavigator In gpx.Select("//*[local-name()='trkpt']")
+                Try
+                    points.Add(ReadTrkpt(trkpt))
+                Catch ex As Exception
+                    problems.Add(GPXValue(trkpt, "*[local-name()='time']"))
+                End Try
+            Next
+        Catch ex As Exception
+            BadGPXFile = True
+        End Try
+        If problems.Count > 0 Then ProblemAt = problems.ToArray
+        If points.Count = 0 Then BadGPXFile = True Else MKGPX.trk.trkseg.trkpt = points.ToArray
+        mkg = "Created by: " & MKGPX.creator & vbNewLine & "Firmware: " & MKGPX.metatata.desc & vbNewLine & "Latest supported firmware: " & LatestFirmwareSupp
+        isLoading = False
+        ShowGPXData()
+        If MKGPX.trk.trkseg.trkpt Is Nothing Then Exit Sub
+        UpdateViews()
+        SyncTime(Me) = 0
+    End Sub
+
+    Private Function ReadTrkpt(ByVal node As XPathNavigator) As _TRKPT
+        Dim pt As New _TRKPT
+        Dim ext As New EXTENSIONS
+        pt.lat = node.GetAttribute("lat", "")
+        pt.lon = node.GetAttribute("lon", "")
+        pt.ele = GPXNumber(GPXValue(node, "*[local-name()='ele']"))
+        pt.time = Xml.XmlConvert.ToDateTime(GPXValue(node, "*[local-name()='time']"), Xml.XmlDateTimeSerializationMode.Local)
+        pt.sat = GPXNumber(GPXValue(node, "*[local-name()='sat']"))
+        Dim e As XPathNavigator = node.SelectSingleNode("*[local-name()='extensions']")
+        ' Only points with extensions come from the logger.
+        If e Is Nothing Then Throw New FormatException("No extensions")
+        ext.Altimeter = GPXList(e, "Altimeter")
+        ext.Variometer = GPXNumber(GPXValue(e, "Variometer"))
+        ext.Course = GPXNumber(GPXValue(e, "Course"))
+        ext.GroundSpeed = GPXNumber(GPXValue(e, "GroundSpeed"))
+        ext.VerticalSpeed = GPXNumber(GPXValue(e, "VerticalSpeed"))
+        ext.FlightTime = GPXNumber(GPXValue(e, "FlightTime"))
+        ext.Voltage = GPXNumber(GPXValue(e, "Voltage"))
+        ext.Current = GPXNumber(GPXValue(e, "Current"))
+        ext.Capacity = GPXNumber(GPXValue(e, "Capacity"))
+        ext.RCQuality = GPXNumber(GPXValue(e, "RCQuality"))
+        ext.RCRSSI = GPXNumber(GPXValue(e, "RCRSSI"))
+        If GPXList(e, "Compass") IsNot Nothing Then ext.Compass = Array.ConvertAll(GPXList(e, "Compass"), Function(v) CInt(GPXNumber(v)))
+        ext.NickAngle = GPXValue(e, "NickAngle")
+        ext.RollAngle = GPXValue(e, "RollAngle")
+        ext.MagnetField = GPXValue(e, "MagnetField")
+        If GPXList(e, "MagnetInclination") IsNot Nothing Then ext.MagnetInclination = Array.ConvertAll(GPXList(e, "MagnetInclination"), Function(v) CInt(GPXNumber(v)))
+        If GPXList(e, "MotorCurrent") IsNot Nothing Then ext.MotorCurrent = Array.ConvertAll(GPXList(e, "MotorCurrent"), Function(v) CShort(GPXNumber(v)))
+        If GPXList(e, "BL_Temperature") IsNot Nothing Then ext.BL_Temperature = Array.ConvertAll(GPXList(e, "BL_Temperature"), Function(v) CShort(GPXNumber(v)))
+        ext.AvailableMotorPower = GPXNumber(GPXValue(e, "AvailableMotorPower"))
+        ext.FC_I2C_ErrorCounter = GPXValue(e, "FC_I2C_ErrorCounter")
+        ext.AnalogInputs = GPXList(e, "AnalogInputs")
+        ext.NCFlag = GPXValue(e, "NCFlag")
+        If GPXList(e, "Servo") IsNot Nothing Then ext.Servo = Array.ConvertAll(GPXList(e, "Servo"), Function(v) CShort(GPXNumber(v)))
+        ext.WP = GPXList(e, "WP")
+        ext.FCFlags2 = GPXList(e, "FCFlags2")
+        ext.ErrorCode = GPXValue(e, "ErrorCode")
+        ext.TargetBearing = GPXValue(e, "TargetBearing")
+        ext.TargetDistance = GPXValue(e, "TargetDistance")
+        ext.RCSticks = GPXList(e, "RCSticks")
+        ext.GPSSticks = GPXList(e, "GPSSticks")
+        pt.ext = ext
+        Return pt
+    End Function
+
+    ''' <summary>
+    ''' Text of the element found by xpath below node, "" when there is none. A bare name is an
+    ''' element of that name.
+    ''' </summary>
+    Private Function GPXValue(ByVal node As XPathNavigator, ByVal xpath As String) As String
+        If Not xpath.Contains("*") Then xpath = "*[local-name()='" & xpath & "']"
+        Dim found As XPathNavigator = node.SelectSingleNode(xpath)
+        If found Is Nothing Then Return ""
+        Return found.Value.Trim
+    End Function
+
+    ''' <summary>
+    ''' Comma-separated values of a multi-value element, Nothing when the point has none.
+    ''' </summary>
+    Private Function GPXList(ByVal node As XPathNavigator, ByVal name As String) As String()
+        If node.SelectSingleNode("*[local-name()='" & name & "']") Is Nothing Then Return Nothing
+        Return GPXValue(node, name).Split(",")
+    End Function
+
+    ''' <summary>
+    ''' Numbers in the log always use "." as decimal point; an empty value is 0 and anything else
+    ''' that is not a number throws.
+    ''' </summary>
+    Private Function GPXNumber(ByVal value As String) As Double
+        If value = "" Then Return 0
+        Return Double.Parse(value, Globalization.CultureInfo.InvariantCulture)
+    End Function
+
     Private Sub TimerResetStatusText_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerResetStatusText.Tick
         ' One-shot: the timer turns itself off after restoring the status bar.
         TimerResetStatusText.Enabled = False

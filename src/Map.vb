@@ -41,6 +41,30 @@ Public Class Map
     Private zoomedOrMoved As Boolean
     Private MouseEntered As Boolean 'Flag if status strip has to be displayed
 
+    Public Sub New()
+        InitializeComponent()
+        PixelTileSize = 256
+        ' Named as FromPixelToCoordinates and FromCoordinatesToPixel use them: the first turns
+        ' radians into degrees, the second degrees into radians.
+        DegreesToRadiansRatio = 180 / Math.PI
+        RadiansToDegreesRatio = Math.PI / 180
+        ' Slots 0 to 60 hold the trail, the longest trail length being 60.
+        ReDim lastx(60)
+        ReDim lasty(60)
+        ReDim lastcolor(60)
+        ReDim lastpsize(60)
+    End Sub
+
+    ''' <summary>
+    ''' Sets the globe for a zoom level: a Mercator globe of PixelTileSize * 2 ^ zoom pixels.
+    ''' </summary>
+    Private Sub NewZoom(ByVal zoom As Double)
+        Dim pixelGlobeSize As Double = PixelTileSize * Math.Pow(2, zoom)
+        XPixelsToDegreesRatio = pixelGlobeSize / 360
+        YPixelsToRadiansRatio = pixelGlobeSize / (2 * Math.PI)
+        PixelGlobeCenter = New PointF(CSng(pixelGlobeSize / 2), CSng(pixelGlobeSize / 2))
+    End Sub
+
     ''' <summary>
     ''' Reload current Map image
     ''' </summary>
@@ -244,8 +268,8 @@ Public Class Map
         Dim vlon As Double
         Dim vlat As Double
 
-        vlon = ToDouble(Main.MKGPX.trk.trkseg.trkpt(Main.activeTrkpt(Me)).lon)
-        vlat = ToDouble(Main.MKGPX.trk.trkseg.trkpt(Main.activeTrkpt(Me)).lat)
+        vlon = ToDouble(Main.MKGPX.trk.trkseg.trkpt(Main.SyncTime(Me)).lon)
+        vlat = ToDouble(Main.MKGPX.trk.trkseg.trkpt(Main.SyncTime(Me)).lat)
 
         ' Points with either coordinate exactly 0, which includes empty text, are not shown.
         If vlon = 0 Or vlat = 0 Then 'Don't paint, if there aren't coordinates
@@ -296,7 +320,7 @@ Public Class Map
         g_icon.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         g_icon.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
-        pbCopterPos.Image = OSD.RotateImage(icon, Main.MKGPX.trk.trkseg.trkpt(Main.activeTrkpt(Me)).ext.Compass(0))
+        pbCopterPos.Image = OSD.RotateImage(icon, Main.MKGPX.trk.trkseg.trkpt(Main.SyncTime(Me)).ext.Compass(0))
         ' Offsets of 12 centre the 24x24 icon on the point.
         pbCopterPos.Left = cpx - 12
         pbCopterPos.Top = cpy - 12
@@ -347,7 +371,7 @@ Public Class Map
             ' raised by the shortfall; example: active 2, trail 5 gives 8. Afterwards trailLength
             ' only selects trail drawing (non-zero); the drawn length comes from indexcount and
             ' tscbTrailLength.
-            Dim [rem] As Integer = Main.activeTrkpt(Me) - trailLength
+            Dim [rem] As Integer = Main.SyncTime(Me) - trailLength
             If [rem] < 0 Then 'does we get below beginning of GPX Track?
                 trailLength = trailLength - [rem]
             End If
@@ -362,7 +386,7 @@ Public Class Map
         End If
 
         Dim newcolor As Color = pathColor
-        Dim i As Long = Main.activeTrkpt(Me)
+        Dim i As Long = Main.SyncTime(Me)
 
         Dim newsize As Integer
         ' With maxPathSize 0 the width is fixed at 2 px. Otherwise it scales with speed, or with
@@ -1075,10 +1099,10 @@ Public Class Map
     End Sub
 
     Private Sub tsbOpenInBrowser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbOpenInBrowser.Click
-        Dim avgLat As String = Main.MKGPX.trk.trkseg.trkpt(Main.activeTrkpt(Me)).lat
+        Dim avgLat As String = Main.MKGPX.trk.trkseg.trkpt(Main.SyncTime(Me)).lat
         ' The raw track point text is used here; only its last character and "+" are removed.
         avgLat = avgLat.Substring(0, avgLat.Length - 1).Replace("+", "")
-        Dim avgLon As String = Main.MKGPX.trk.trkseg.trkpt(Main.activeTrkpt(Me)).lon
+        Dim avgLon As String = Main.MKGPX.trk.trkseg.trkpt(Main.SyncTime(Me)).lon
         avgLon = avgLon.Substring(0, avgLon.Length - 1).Replace("+", "")
 
         Try

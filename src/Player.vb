@@ -16,6 +16,91 @@ Public Class Player
         AddHandler btn1minus.Click, AddressOf btn1minus_Click
     End Sub
 
+    ''' <summary>
+    ''' First and last point to play: GridView's range when one is selected, else the whole track.
+    ''' </summary>
+    Private Function FirstPoint() As Long
+        If GridView.firstselected <> 0 Or GridView.lastselected <> 0 Then Return GridView.firstselected
+        Return 0
+    End Function
+
+    Private Function LastPoint() As Long
+        If GridView.firstselected <> 0 Or GridView.lastselected <> 0 Then Return GridView.lastselected
+        Return Main.MKGPX.trk.trkseg.trkpt.Length - 1
+    End Function
+
+    ''' <summary>
+    ''' Moves the common time to point, kept within the points to play.
+    ''' </summary>
+    Private Sub MoveTo(ByVal point As Long)
+        If Main.MKGPX.trk.trkseg.trkpt Is Nothing Then Exit Sub
+        If point < FirstPoint() Then point = FirstPoint()
+        If point > LastPoint() Then point = LastPoint()
+        Main.SyncTime(Me) = point
+    End Sub
+
+    Private Sub TimerPlayer_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Main.MKGPX.trk.trkseg.trkpt Is Nothing Then
+            btnStop_Click()
+            Exit Sub
+        End If
+        If Main.SyncTime(Me) >= LastPoint() Then
+            ' At the end playing starts again at the first point with loop, else it stops.
+            If cbLoop.Checked Then
+                MoveTo(FirstPoint())
+            Else
+                TimerPlayer.Enabled = False
+                btnPlay.Image = My.Resources.Play_n
+            End If
+        Else
+            MoveTo(Main.SyncTime(Me) + 1)
+        End If
+    End Sub
+
+    Private Sub btnPlay_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If TimerPlayer.Enabled Then
+            TimerPlayer.Enabled = False
+            btnPlay.Image = My.Resources.Play_h
+            Exit Sub
+        End If
+        If Main.MKGPX.trk.trkseg.trkpt Is Nothing Then Exit Sub
+        ' Only one player drives the common time.
+        If VirtualOSD.tsbPlay.Text = "Pause" Then VirtualOSD.tsbStop_Click(Me, Nothing)
+        If Main.SyncTime(Me) >= LastPoint() Or Main.SyncTime(Me) < FirstPoint() Then MoveTo(FirstPoint())
+        TimerPlayer.Enabled = True
+        btnPlay.Image = My.Resources.Pause_h
+    End Sub
+
+    Public Sub btnStop_Click(Optional ByVal sender As Object = Nothing, Optional ByVal e As System.EventArgs = Nothing)
+        TimerPlayer.Enabled = False
+        btnPlay.Image = My.Resources.Play_n
+        MoveTo(FirstPoint())
+    End Sub
+
+    Private Sub btnFirst_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        MoveTo(FirstPoint())
+    End Sub
+
+    Private Sub btnLast_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        MoveTo(LastPoint())
+    End Sub
+
+    Private Sub btn1plus_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        MoveTo(Main.SyncTime(Me) + 1)
+    End Sub
+
+    Private Sub btn1minus_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        MoveTo(Main.SyncTime(Me) - 1)
+    End Sub
+
+    Private Sub btn10plus_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        MoveTo(Main.SyncTime(Me) + 10)
+    End Sub
+
+    Private Sub btn10min_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        MoveTo(Main.SyncTime(Me) - 10)
+    End Sub
+
     Private Sub btnPlay_MouseDown() Handles btnPlay.MouseDown
         If TimerPlayer.Enabled = False Then
             btnPlay.Image = My.Resources.Play_s
@@ -63,9 +148,9 @@ Public Class Player
 
         ' Indices are zero-based, so 1 is added for display. Position 0 shows as "#1".
         If GridView.firstselected <> 0 Or GridView.lastselected <> 0 Then
-            Me.Text = "Player - Trackpoint #" & Main.Position + 1 & "/" & GridView.firstselected + 1 & "-" & GridView.lastselected + 1
+            Me.Text = "Player - Trackpoint #" & Main.SyncTime(Me) + 1 & "/" & GridView.firstselected + 1 & "-" & GridView.lastselected + 1
         Else
-            Me.Text = "Player - Trackpoint #" & Main.Position + 1 & "/" & Main.MKGPX.trk.trkseg.trkpt.Length
+            Me.Text = "Player - Trackpoint #" & Main.SyncTime(Me) + 1 & "/" & Main.MKGPX.trk.trkseg.trkpt.Length
         End If
     End Sub
 

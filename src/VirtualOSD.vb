@@ -194,15 +194,25 @@ Public Class VirtualOSD
             ' When a grid range is selected, playback loops: reaching lastselected seeks back to
             ' firstselected plus startSync.
             If GridView.firstselected <> 0 Or GridView.lastselected <> 0 Then
-                If Main(Me) >= GridView.lastselected Then
+                If Main.SyncTime(Me) >= GridView.lastselected Then
                     AxWMP.Ctlcontrols.currentPosition = GridView.firstselected + startSync
                 End If
             End If
             SyncAll()
         Else
-            If Main(Me) >= 0 And endSync > 0 Then OSD.UpdateOSD(CInt(Main(Me)), True, timer1counter)
+            If Main.SyncTime(Me) >= 0 And endSync > 0 Then OSD.UpdateOSD(CInt(Main.SyncTime(Me)), True, timer1counter)
         End If
         timer1counter += 1
+    End Sub
+
+    ''' <summary>
+    ''' Moves the common time to the point the video is at and keeps the next second's point for
+    ''' the blend between points. Without two different sync points there is no mapping.
+    ''' </summary>
+    Public Sub SyncAll()
+        If endSync = startSync Then Exit Sub
+        Main.SyncTime(Me) = getSyncTime(0)
+        NextInterpSyncTime = getSyncTime(1)
     End Sub
 
     Public Function getSyncTime(ByVal addSecs As Integer) As Integer
@@ -252,7 +262,7 @@ Public Class VirtualOSD
         If tsmVideo.Checked Then
             startSync = AxWMP.Ctlcontrols.currentPosition
         Else
-            startSync = -Main(Me)
+            startSync = -Main.SyncTime(Me)
         End If
         tsbSaveSync.Text = "Save sync*"
         OSDSync.lblSyncStart.Text = "SyncStart: " & startSync
@@ -263,7 +273,7 @@ Public Class VirtualOSD
         If tsmVideo.Checked Then
             endSync = AxWMP.Ctlcontrols.currentPosition
         Else
-            endSync = Main(Me)
+            endSync = Main.SyncTime(Me)
         End If
         tsbSaveSync.Text = "Save sync*"
         OSDSync.lblSyncEnd.Text = "SyncEnd: " & endSync
