@@ -170,9 +170,11 @@ Partial Public Class Main
         End If
         Try
             For Each line As String In IO.File.ReadAllLines(File)
-                If line.IndexOf("=") < 0 Then Continue For
-                Dim key As String = line.Substring(0, line.IndexOf("="))
-                Dim value As String = line.Substring(line.IndexOf("=") + 1)
+                ' The UNIT key holds "=" itself, so its value starts after the last one.
+                Dim split As Integer = If(line.StartsWith("UNIT("), line.LastIndexOf("="), line.IndexOf("="))
+                If split < 0 Then Continue For
+                Dim key As String = line.Substring(0, split)
+                Dim value As String = line.Substring(split + 1)
                 Dim v() As String = value.Split(",")
                 Select Case key
                     Case "LogsDirectory"

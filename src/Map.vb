@@ -1323,7 +1323,7 @@ Public Class Map
         Try
             If System.IO.File.Exists(Application.StartupPath & "\CustomIcon.png") Then
                 ' Image.FromFile keeps the file open while the image is in use.
-                CustomIcon = System.Drawing.Image.FromFile(Application.StartupPath & "\CustomIcon.png")
+                CustomIcon = System.Drawing.Image.FromFile(System.IO.Path.Combine(Application.StartupPath, "CustomIcon.png"))
             End If
             ' Custom is enabled even without the file. Choosing it then leaves CustomIcon as
             ' Nothing and the click handler returns early.

@@ -63,13 +63,26 @@ Friend Module TestHelpers
     End Function
 
     ''' <summary>
+    ''' Raises a mouse event (OnMouseDown, OnMouseUp, OnMouseMove) on a control as a user's mouse would.
+    ''' </summary>
+    Sub Mouse(ByVal control As Control, ByVal handler As String, ByVal button As MouseButtons, ByVal x As Integer, ByVal y As Integer)
+        Raise(control, handler, New MouseEventArgs(button, 1, x, y, 0))
+    End Sub
+
+    Sub Raise(ByVal control As Object, ByVal handler As String, ByVal e As EventArgs)
+        Dim method = control.GetType.GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType}, Nothing)
+        If method Is Nothing Then method = control.GetType.GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        method.Invoke(control, {e})
+    End Sub
+
+    ''' <summary>
     ''' Lets the windows handle their messages and timers for ms milliseconds.
     ''' </summary>
-    Sub Pump(Optional ByVal ms As Integer = 50)
+    Sub Pump(Optional ByVal ms As Integer = 50, Optional ByVal done As Func(Of Boolean) = Nothing)
         Dim until As Date = Now.AddMilliseconds(ms)
         Do
             Application.DoEvents()
             Thread.Sleep(5)
-        Loop While Now < until
+        Loop While Now < until AndAlso (done Is Nothing OrElse Not done())
     End Sub
 End Module
