@@ -42,11 +42,13 @@ Public Class GraphValues
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
+        ' The selection is copied first: removing items while walking SelectedItems skips or
+        ' overruns entries under Mono.
         Dim Item As ListViewItem
         ' Graph views take no more additions once 12 values are selected; the flag view has no
         ' limit.
         If lwSel.Items.Count > 11 And Index < 10 Then Exit Sub
-        For Each Item In lwAvail.SelectedItems
+        For Each Item In lwAvail.SelectedItems.Cast(Of ListViewItem).ToArray
             lwSel.Items.Add(Item.Clone)
             ' Name and Text are set again after cloning so the moved item keeps its key.
             lwSel.Items(lwSel.Items.Count - 1).Name = Item.Name
@@ -57,7 +59,7 @@ Public Class GraphValues
 
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
         Dim Item As ListViewItem
-        For Each Item In lwSel.SelectedItems
+        For Each Item In lwSel.SelectedItems.Cast(Of ListViewItem).ToArray
             lwAvail.Items.Add(Item.Clone)
             lwAvail.Items(lwAvail.Items.Count - 1).Name = Item.Name
             lwAvail.Items(lwAvail.Items.Count - 1).Text = Item.Text

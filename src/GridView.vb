@@ -143,7 +143,8 @@ Public Class GridView
     End Function
 
     Private Sub gView_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles gView.SelectionChanged
-        If suspend Or Main.timeIsSet Then Exit Sub
+        ' Closing the grid clears its rows, which is no choice of the user's.
+        If suspend Or Disposing Or Main.timeIsSet Then Exit Sub
         If gView.SelectedRows.Count = 0 Then Exit Sub
         Dim first As Long = gView.Rows.Count
         Dim last As Long = -1

@@ -17,7 +17,7 @@ Public Class GridViewValues
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        For Each item As ListViewItem In lwAvail.SelectedItems
+        For Each item As ListViewItem In lwAvail.SelectedItems.Cast(Of ListViewItem).ToArray
             lwSel.Items.Add(item.Clone)
             ' Carries the index key over to the copy.
             lwSel.Items(lwSel.Items.Count - 1).Name = item.Name
@@ -26,7 +26,7 @@ Public Class GridViewValues
     End Sub
 
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
-        For Each item As ListViewItem In lwSel.SelectedItems
+        For Each item As ListViewItem In lwSel.SelectedItems.Cast(Of ListViewItem).ToArray
             lwAvail.Items.Add(item.Clone)
             lwAvail.Items(lwAvail.Items.Count - 1).Name = item.Name
             item.Remove()

@@ -5,10 +5,12 @@ Imports MK_GPXTool
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The program's windows are default instances, one set per thread: each test runs on a thread
-''' of its own, so it starts with new windows, and disposes them at its end.
+''' The program runs on one UI thread, and Mono hands asynchronous results (a map image) to the
+''' first one: every test runs on one such thread, each starting with new default windows.
 ''' </summary>
 Friend Module TestHelpers
+    Private ReadOnly work As New Concurrent.BlockingCollection(Of Action)
+    Private uiThread As Thread
 
     Friend ReadOnly Property Forms As Global.MK_GPXTool.My.MyProject.MyForms
         Get
@@ -17,22 +19,52 @@ Friend Module TestHelpers
     End Property
 
     Sub RunUI(ByVal test As Action)
+        SyncLock work
+            If uiThread Is Nothing Then
+                uiThread = New Thread(Sub()
+                                          ' An error in an event handler fails the test instead of showing a dialog.
+                                          Try
+                                              Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
+                                          Catch ex As InvalidOperationException
+                                          End Try
+                                          Do
+                                              work.Take().Invoke()
+                                          Loop
+                                      End Sub)
+                uiThread.SetApartmentState(ApartmentState.STA)
+                uiThread.IsBackground = True
+                uiThread.Start()
+            End If
+        End SyncLock
         Dim failure As Exception = Nothing
-        Dim t As New Thread(Sub()
-                                Try
-                                    test()
-                                Catch ex As Exception
-                                    failure = ex
-                                Finally
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-                                        f.Dispose()
-                                    Next
-                                End Try
-                            End Sub)
-        t.SetApartmentState(ApartmentState.STA)
-        t.Start()
-        t.Join()
+        Dim done As New ManualResetEventSlim
+        work.Add(Sub()
+                     Try
+                         test()
+                     Catch ex As Exception
+                         failure = ex
+                     End Try
+                     Try
+                         CloseForms()
+                     Catch ex As Exception
+                         If failure Is Nothing Then failure = ex
+                     End Try
+                     done.Set()
+                 End Sub)
+        If Not done.Wait(TimeSpan.FromMinutes(2)) Then Throw New TimeoutException("The test did not end in two minutes.")
         If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ''' <summary>
+    ''' Disposes the windows, so the next use of a default instance makes a new one.
+    ''' </summary>
+    Private Sub CloseForms()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+            f.Dispose()
+        Next
+        For Each p In Forms.GetType.GetProperties
+            If GetType(Form).IsAssignableFrom(p.PropertyType) Then p.SetValue(Forms, Nothing)
+        Next
     End Sub
 
     Function DataFile(ByVal name As String) As String
