@@ -420,8 +420,11 @@ Partial Public Class Main
             ' The local list comes back before re-parsing, so the card's list is never left in
             ' LogFiles.
             LogFiles = Existing
-            'Parse Log
-            If Moved Then ParseLogDir(FBDlog.SelectedPath)
+            'Parse Log and show the tree again
+            If Moved Then
+                ParseLogDir(FBDlog.SelectedPath)
+                UpdateTVLog()
+            End If
         End If
     End Sub
 

@@ -108,6 +108,32 @@ Friend Module TestHelpers
     End Sub
 
     ''' <summary>
+    ''' Answers the next showing of a modal window as a user would: answer gets the window once
+    ''' it is shown and returns True when it has answered.
+    ''' </summary>
+    Sub AnswerWhenShown(ByVal answer As Func(Of Boolean))
+        Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   If answer() Then timer.Dispose()
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next showing of a file dialog with file, as typing its name and pressing Open.
+    ''' </summary>
+    Sub AnswerFileDialog(ByVal dialog As FileDialog, ByVal file As String)
+        Dim field = Function(name As String) GetType(FileDialog).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)
+        AnswerWhenShown(Function()
+                            Dim form As Form = field("form")
+                            If form Is Nothing OrElse Not form.Visible Then Return False
+                            CType(field("fileNameComboBox"), ComboBox).Text = file
+                            CType(field("openSaveButton"), Button).PerformClick()
+                            Return True
+                        End Function)
+    End Sub
+
+    ''' <summary>
     ''' Lets the windows handle their messages and timers for ms milliseconds.
     ''' </summary>
     Sub Pump(Optional ByVal ms As Integer = 50, Optional ByVal done As Func(Of Boolean) = Nothing)
