@@ -22,6 +22,8 @@ Partial Public Class Main
                 ' its own change.
                 If sender.Name <> "OSD" And OSD.Visible And OSD.WindowState <> FormWindowState.Minimized Then OSD.UpdateOSD(_synctime, False, 0)
                 If sender.Name <> "GridView" And sender.Name <> "Main" And GridView.Visible And GridView.WindowState <> FormWindowState.Minimized Then
+                    ' The grid selects several rows, so the row of the last time is let go first.
+                    GridView.gView.ClearSelection()
                     GridView.gView.Rows(_synctime).Selected = True
                     GridView.gView.FirstDisplayedScrollingRowIndex = _synctime
                 End If

@@ -47,7 +47,8 @@ Public Class GridViewTests
                   Assert.Equal(1L, m.SyncTime(m))
                   ' A time set elsewhere selects the row.
                   m.SyncTime(Forms.Player) = 3
-                  Assert.True(grid.gView.Rows(3).Selected)
+                  m.SyncTime(Forms.Player) = 2
+                  Assert.Equal({2}, grid.gView.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Index))
               End Sub)
     End Sub
 
