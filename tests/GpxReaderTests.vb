@@ -3,9 +3,11 @@ Imports MK_GPXTool
 Public Class GpxReaderTests
 
     <Fact>
-    Public Sub ALogIsReadPointByPointAndItsStatisticsShown()
+    Public Sub ALogOpenedFromTheMenuIsReadPointByPointAndItsStatisticsShown()
         RunUI(Sub()
-                  Dim m As Main = StartWithLog()
+                  Dim m As Main = StartMain()
+                  AnswerFileDialog(m.OpenGPXFileDialog, DataFile("flight.gpx"))
+                  m.LoadGPXFileToolStripMenuItem.PerformClick()
                   Dim pts = m.MKGPX.trk.trkseg.trkpt
                   Assert.Equal(6, pts.Length)
                   Assert.Equal("FC HW:2.1 SW:0.88m + NC HW:2.0 SW:0.88m", m.MKGPX.metatata.desc)

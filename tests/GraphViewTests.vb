@@ -14,6 +14,8 @@ Public Class GraphViewTests
                   Assert.Equal(New Rectangle(40, 50, 500, 300), m._graphView(2).Bounds)
                   Assert.True(m.GraphViewsMst.Items(2).Font.Bold)
                   Assert.False(m.GraphViewsMst.Items(3).Font.Bold)
+                  m.tsbOpenGraphView.PerformClick()
+                  Assert.True(m.GraphViewsMst.Visible)
                   m.ToolStripMenuItem4.PerformClick()
                   Assert.True(m._graphView(3).Visible)
                   m.CloseAllToolStripMenuItem.PerformClick()

@@ -39,7 +39,7 @@ Public Class MainWindowTests
                   Forms.Map.TrailToolStripMenuItem_Click(Nothing, Nothing)
                   Forms.Player.Visible = True
                   Forms.Player.Location = New Point(120, 130)
-                  m.Close()
+                  m.ExitToolStripMenuItem.PerformClick()
               End Sub)
         RunUI(Sub()
                   Dim m As Main = StartMain(keepConfig:=True)
@@ -56,6 +56,18 @@ Public Class MainWindowTests
                   Assert.True(Forms.Player.Visible)
                   Assert.Equal(New Point(120, 130), Forms.Player.Location)
               End Sub)
+        ' Settings > Import config... reads a chosen file the same way.
+        Dim imported As String = Path.Combine(Path.GetTempPath(), "imported-" & Guid.NewGuid.ToString("N") & ".ini")
+        File.Move(Path.Combine(Application.StartupPath, "MK_GPXTool.ini"), imported)
+        RunUI(Sub()
+                  Dim m As Main = StartMain()
+                  Assert.Equal(1, m.UNIT)
+                  AnswerFileDialog(m.ImportSettingsFileDialog, imported)
+                  m.ImportConfigToolStripMenuItem.PerformClick()
+                  Assert.Equal(2, m.UNIT)
+                  Assert.Equal("Alt, speed", m._graphView(1).GVName)
+              End Sub)
+        File.Delete(imported)
     End Sub
 
     <Fact>
