@@ -184,14 +184,7 @@ Partial Public Class Main
                             UpdateTVLog()
                         End If
                     Case "GridViewValues"
-                        GridViewValues.lwSel.Items.Clear()
-                        GridViewValues.lwAvail.Items.Clear()
-                        For i As Integer = 0 To DataValueNames.Length - 1
-                            If Array.IndexOf(v, i.ToString) < 0 Then GridViewValues.lwAvail.Items.Add(i.ToString, DataValueNames(i), i)
-                        Next
-                        For Each name As String In v
-                            If name <> "" Then GridViewValues.lwSel.Items.Add(name, DataValueNames(name), CInt(name))
-                        Next
+                        SelectValues(GridViewValues.lwSel, GridViewValues.lwAvail, DataValueNames, v, True)
                     Case "MKToolWindowX/Y/W/H"
                         MKToolPos = New Point(v(0), v(1))
                         MKToolSiz = New Size(v(2), v(3))
@@ -219,13 +212,7 @@ Partial Public Class Main
                         MKGraphSiz(10) = New Size(v(2), v(3))
                         ApplyWindowConfig(GraphViewFlags, v)
                     Case "MKGraphFlagsValues"
-                        _graphValues(10).ClearItems()
-                        For Each name As String In GraphFlagsNames
-                            If Array.IndexOf(v, name) < 0 Then _graphValues(10).lwAvail.Items.Add(name, name, 0)
-                        Next
-                        For Each name As String In v
-                            If name <> "" Then _graphValues(10).lwSel.Items.Add(name, name, 0)
-                        Next
+                        SelectValues(_graphValues(10).lwSel, _graphValues(10).lwAvail, GraphFlagsNames, v, False)
                     Case "MKGraphNames"
                         ' "§§" stands for a comma inside a name.
                         For i As Integer = 0 To Math.Min(v.Length, 10) - 1
@@ -251,13 +238,7 @@ Partial Public Class Main
                             ApplyWindowConfig(_graphView(i), v)
                         ElseIf key.StartsWith("MKGraphValues") Then
                             Dim i As Integer = CInt(key.Substring(13)) - 1
-                            _graphValues(i).ClearItems()
-                            For j As Integer = 0 To GraphValuesNames.Length - 1
-                                If Array.IndexOf(v, j.ToString) < 0 Then _graphValues(i).lwAvail.Items.Add(j.ToString, GraphValuesNames(j), j)
-                            Next
-                            For Each name As String In v
-                                If name <> "" Then _graphValues(i).lwSel.Items.Add(name, GraphValuesNames(name), CInt(name))
-                            Next
+                            SelectValues(_graphValues(i).lwSel, _graphValues(i).lwAvail, GraphValuesNames, v, True)
                         End If
                 End Select
             Next
@@ -265,6 +246,24 @@ Partial Public Class Main
             MsgBox("Error reading configuration:" & vbNewLine & ex.Message, MsgBoxStyle.Critical)
         End Try
         UpdateOpenGraphsIndicator()
+    End Sub
+
+    ''' <summary>
+    ''' Puts the saved items into sel and the rest of names into avail. Items are keyed by their
+    ''' index into names (byIndex) or, for the flags, by the name itself.
+    ''' </summary>
+    Private Sub SelectValues(ByVal sel As ListView, ByVal avail As ListView, ByVal names() As String, ByVal saved() As String, ByVal byIndex As Boolean)
+        sel.Items.Clear()
+        avail.Items.Clear()
+        For i As Integer = 0 To names.Length - 1
+            Dim key As String = If(byIndex, i.ToString, names(i))
+            If Array.IndexOf(saved, key) < 0 Then avail.Items.Add(key, names(i), If(byIndex, i, 0))
+        Next
+        For Each key As String In saved
+            If key = "" Then Continue For
+            Dim i As Integer = If(byIndex, CInt(key), Array.IndexOf(names, key))
+            sel.Items.Add(key, If(byIndex, names(i), key), If(byIndex, i, 0))
+        Next
     End Sub
 
     ''' <summary>

@@ -162,7 +162,7 @@ Partial Public Class Main
                 Try
                     points.Add(ReadTrkpt(trkpt))
                 Catch ex As Exception
-                    problems.Add(GPXValue(trkpt, "*[local-name()='time']"))
+                    problems.Add(GPXValue(trkpt, "time"))
                 End Try
             Next
         Catch ex As Exception
@@ -183,9 +183,9 @@ Partial Public Class Main
         Dim ext As New EXTENSIONS
         pt.lat = node.GetAttribute("lat", "")
         pt.lon = node.GetAttribute("lon", "")
-        pt.ele = GPXNumber(GPXValue(node, "*[local-name()='ele']"))
-        pt.time = Xml.XmlConvert.ToDateTime(GPXValue(node, "*[local-name()='time']"), Xml.XmlDateTimeSerializationMode.Local)
-        pt.sat = GPXNumber(GPXValue(node, "*[local-name()='sat']"))
+        pt.ele = GPXNumber(GPXValue(node, "ele"))
+        pt.time = Xml.XmlConvert.ToDateTime(GPXValue(node, "time"), Xml.XmlDateTimeSerializationMode.Local)
+        pt.sat = GPXNumber(GPXValue(node, "sat"))
         Dim e As XPathNavigator = node.SelectSingleNode("*[local-name()='extensions']")
         ' Only points with extensions come from the logger.
         If e Is Nothing Then Throw New FormatException("No extensions")
@@ -200,18 +200,18 @@ Partial Public Class Main
         ext.Capacity = GPXNumber(GPXValue(e, "Capacity"))
         ext.RCQuality = GPXNumber(GPXValue(e, "RCQuality"))
         ext.RCRSSI = GPXNumber(GPXValue(e, "RCRSSI"))
-        If GPXList(e, "Compass") IsNot Nothing Then ext.Compass = Array.ConvertAll(GPXList(e, "Compass"), Function(v) CInt(GPXNumber(v)))
+        ext.Compass = GPXList(e, "Compass", Function(v) CInt(GPXNumber(v)))
         ext.NickAngle = GPXValue(e, "NickAngle")
         ext.RollAngle = GPXValue(e, "RollAngle")
         ext.MagnetField = GPXValue(e, "MagnetField")
-        If GPXList(e, "MagnetInclination") IsNot Nothing Then ext.MagnetInclination = Array.ConvertAll(GPXList(e, "MagnetInclination"), Function(v) CInt(GPXNumber(v)))
-        If GPXList(e, "MotorCurrent") IsNot Nothing Then ext.MotorCurrent = Array.ConvertAll(GPXList(e, "MotorCurrent"), Function(v) CShort(GPXNumber(v)))
-        If GPXList(e, "BL_Temperature") IsNot Nothing Then ext.BL_Temperature = Array.ConvertAll(GPXList(e, "BL_Temperature"), Function(v) CShort(GPXNumber(v)))
+        ext.MagnetInclination = GPXList(e, "MagnetInclination", Function(v) CInt(GPXNumber(v)))
+        ext.MotorCurrent = GPXList(e, "MotorCurrent", Function(v) CShort(GPXNumber(v)))
+        ext.BL_Temperature = GPXList(e, "BL_Temperature", Function(v) CShort(GPXNumber(v)))
         ext.AvailableMotorPower = GPXNumber(GPXValue(e, "AvailableMotorPower"))
         ext.FC_I2C_ErrorCounter = GPXValue(e, "FC_I2C_ErrorCounter")
         ext.AnalogInputs = GPXList(e, "AnalogInputs")
         ext.NCFlag = GPXValue(e, "NCFlag")
-        If GPXList(e, "Servo") IsNot Nothing Then ext.Servo = Array.ConvertAll(GPXList(e, "Servo"), Function(v) CShort(GPXNumber(v)))
+        ext.Servo = GPXList(e, "Servo", Function(v) CShort(GPXNumber(v)))
         ext.WP = GPXList(e, "WP")
         ext.FCFlags2 = GPXList(e, "FCFlags2")
         ext.ErrorCode = GPXValue(e, "ErrorCode")
@@ -240,6 +240,15 @@ Partial Public Class Main
     Private Function GPXList(ByVal node As XPathNavigator, ByVal name As String) As String()
         If node.SelectSingleNode("*[local-name()='" & name & "']") Is Nothing Then Return Nothing
         Return GPXValue(node, name).Split(",")
+    End Function
+
+    ''' <summary>
+    ''' The values of a multi-value element converted one by one, Nothing when the point has none.
+    ''' </summary>
+    Private Function GPXList(Of T)(ByVal node As XPathNavigator, ByVal name As String, ByVal convert As Converter(Of String, T)) As T()
+        Dim values() As String = GPXList(node, name)
+        If values Is Nothing Then Return Nothing
+        Return Array.ConvertAll(values, convert)
     End Function
 
     ''' <summary>
