@@ -139,7 +139,13 @@ Public Class Map
 
         ' The requested image size is the picture box size. For map styles RestrictSize caps it at
         ' 640x640.
-        pbCourse.LoadAsync("http://maps.google.com/maps/api/staticmap?center=" + avgla + "," + avglo + "&zoom=" & zoom & "&size=" & pbCourse.Width & "x" & pbCourse.Height & "&maptype=" & paramMapStyle & "&sensor=true")
+        Try
+            pbCourse.LoadAsync("http://maps.google.com/maps/api/staticmap?center=" + avgla + "," + avglo + "&zoom=" & zoom & "&size=" & pbCourse.Width & "x" & pbCourse.Height & "&maptype=" & paramMapStyle & "&sensor=true")
+        Catch ex As NotSupportedException
+            ' Mono loads one image at a time, so this request is asked again 1 s later.
+            TimerReloadMap.Enabled = False
+            TimerReloadMap.Enabled = True
+        End Try
 
         FullMapDrawn = False
 

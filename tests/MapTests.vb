@@ -64,6 +64,38 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub AMapLeftOpenGetsItsImageWhenTheProgramStartsWithALogOnTheCommandLine()
+        RunUI(Sub()
+                  Dim m As Main = StartWithLog()
+                  OpenMap(m)
+                  ' A graph view lets the map's resize reload run while the log is being shown.
+                  m.ToolStripMenuItemGW1.PerformClick()
+                  m.ExitToolStripMenuItem.PerformClick()
+              End Sub)
+        RunUI(Sub()
+                  ' The command line as the program's start hands it on: My.Application is one per thread.
+                  Dim application = Global.MK_GPXTool.My.MyProject.Application
+                  Dim commandLine = GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                  Dim before = application.CommandLineArgs
+                  commandLine.SetValue(application, New ObjectModel.ReadOnlyCollection(Of String)({DataFile("flight.gpx")}))
+                  Try
+                      Dim map As Map = Forms.Map
+                      ' A slow start, as the first one on a machine: the reload that the map's new
+                      ' size asks for falls due while the log is being shown.
+                      AddHandler map.VisibleChanged, Sub() Thread.Sleep(600)
+                      Dim m As Main = StartMain(keepConfig:=True)
+                      Assert.Equal(DataFile("flight.gpx"), m.CurrentGPXFile)
+                      Assert.True(map.Visible)
+                      Pump(5000, Function() map.pbCourse.BackgroundImage IsNot Nothing And Not map.isUpdatingMap)
+                      Assert.Equal(map.pbCourse.Size, map.pbCourse.BackgroundImage.Size)
+                      Assert.True(PathPixels(map) > 0)
+                  Finally
+                      commandLine.SetValue(application, before)
+                  End Try
+              End Sub)
+    End Sub
+
+    <Fact>
     Public Sub EachMapStyleAsksForItsImageAndNoMapDrawsOnItsBackground()
         RunUI(Sub()
                   Dim m As Main = StartWithLog()

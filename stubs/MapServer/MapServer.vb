@@ -42,24 +42,28 @@ Public Module MapServer
 
     Private Sub Answer(ByVal client As TcpClient)
         Using client
-            Dim stream As NetworkStream = client.GetStream()
-            Dim reader As New StreamReader(stream, Encoding.ASCII)
-            Dim requestLine As String = reader.ReadLine()
-            Do
-                Dim header As String = reader.ReadLine()
-                If header Is Nothing OrElse header = "" Then Exit Do
-            Loop
-            Dim body() As Byte = Nothing
-            If requestLine IsNot Nothing Then body = StaticMap(requestLine)
-            Dim status As String = If(body Is Nothing, "404 Not Found", "200 OK")
-            If body Is Nothing Then body = Encoding.ASCII.GetBytes("Not found")
-            Dim head As String = "HTTP/1.0 " & status & vbCrLf &
-                                 "Content-Type: " & If(status = "200 OK", "image/png", "text/plain") & vbCrLf &
-                                 "Content-Length: " & body.Length & vbCrLf &
-                                 "Connection: close" & vbCrLf & vbCrLf
-            Dim headBytes() As Byte = Encoding.ASCII.GetBytes(head)
-            stream.Write(headBytes, 0, headBytes.Length)
-            stream.Write(body, 0, body.Length)
+            Try
+                Dim stream As NetworkStream = client.GetStream()
+                Dim reader As New StreamReader(stream, Encoding.ASCII)
+                Dim requestLine As String = reader.ReadLine()
+                Do
+                    Dim header As String = reader.ReadLine()
+                    If header Is Nothing OrElse header = "" Then Exit Do
+                Loop
+                Dim body() As Byte = Nothing
+                If requestLine IsNot Nothing Then body = StaticMap(requestLine)
+                Dim status As String = If(body Is Nothing, "404 Not Found", "200 OK")
+                If body Is Nothing Then body = Encoding.ASCII.GetBytes("Not found")
+                Dim head As String = "HTTP/1.0 " & status & vbCrLf &
+                                     "Content-Type: " & If(status = "200 OK", "image/png", "text/plain") & vbCrLf &
+                                     "Content-Length: " & body.Length & vbCrLf &
+                                     "Connection: close" & vbCrLf & vbCrLf
+                Dim headBytes() As Byte = Encoding.ASCII.GetBytes(head)
+                stream.Write(headBytes, 0, headBytes.Length)
+                stream.Write(body, 0, body.Length)
+            Catch ex As IOException
+                ' The program went away during the answer: only this answer ends.
+            End Try
         End Using
     End Sub
 
