@@ -80,6 +80,7 @@ Public Class VirtualOSD
             alreadyPlayed = False
             btnSyncEnd.Enabled = True
             btnSyncStart.Enabled = True
+            tsbSaveSync.Enabled = True
         Catch ex As Exception
         End Try
     End Sub

@@ -43,6 +43,7 @@ Public Class VirtualOSDTests
                   osd.btnSyncStart.PerformClick()
                   osd.AxWMP.Ctlcontrols.currentPosition = 6
                   osd.btnSyncEnd.PerformClick()
+                  Assert.True(osd.tsbSaveSync.Enabled)
                   osd.tsbSaveSync.PerformClick()
                   Assert.Equal("Save sync", osd.tsbSaveSync.Text)
                   m.tsbOpenGridView.PerformClick()
