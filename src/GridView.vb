@@ -41,8 +41,6 @@ Public Class GridView
         suspend = True
         gView.Rows.Clear()
         gView.Columns.Clear()
-        firstselected = 0
-        lastselected = 0
         If Not Main.MKGPX.trk.trkseg.trkpt Is Nothing Then
             For Each item As ListViewItem In GridViewValues.lwSel.Items
                 gView.Columns.Add(item.Name, Main.DataValueNames(item.Name))
@@ -57,6 +55,12 @@ Public Class GridView
                     gView.Rows.Add(row)
                 Next
                 gView.ClearSelection()
+                ' A selected range stays selected; a new log has no range.
+                If lastselected > 0 Then
+                    For i As Integer = CInt(firstselected) To CInt(lastselected)
+                        gView.Rows(i).Selected = True
+                    Next
+                End If
             End If
         End If
         tsbExportCSV.Enabled = gView.Rows.Count > 0

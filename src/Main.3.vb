@@ -21,9 +21,12 @@ Partial Public Class Main
                 ' Views skip the sender by name so a view that set the time is not updated from
                 ' its own change.
                 If sender.Name <> "OSD" And OSD.Visible And OSD.WindowState <> FormWindowState.Minimized Then OSD.UpdateOSD(_synctime, False, 0)
-                If sender.Name <> "GridView" And sender.Name <> "Main" And GridView.Visible And GridView.WindowState <> FormWindowState.Minimized Then
+                If sender.Name <> "GridView" And sender.Name <> "Main" And GridView.Visible And GridView.WindowState <> FormWindowState.Minimized And GridView.gView.Columns.Count > 0 Then
                     ' The grid selects several rows, so the row of the last time is let go first.
                     GridView.gView.ClearSelection()
+                    ' The current cell scrolls its row into view; under Mono the first displayed row
+                    ' alone does not.
+                    GridView.gView.CurrentCell = GridView.gView.Rows(_synctime).Cells(0)
                     GridView.gView.Rows(_synctime).Selected = True
                     GridView.gView.FirstDisplayedScrollingRowIndex = _synctime
                 End If

@@ -97,9 +97,8 @@ Partial Public Class Main
         Try
             With TVLog
                 For Each it As MK_GPXTool.Main._LOGDIR In LogFiles
-                    ' A placeholder entry for an empty GPX folder also has length 1 and adds
-                    ' nothing here.
-                    count += (it.logfile.Length - 1)
+                    ' The placeholder entry of an empty GPX folder is no log and adds nothing.
+                    If it.logfile(0) <> "No GPX files found!" Then count += it.logfile.Length
                 Next
                 .SuspendLayout()
                 TVLog.Nodes.Clear()

@@ -43,7 +43,7 @@ Public Class AutoMoveLogsTests
                   AnswerWhenShown(Function() Forms.AutoMoveLogs.Visible AndAlso ClickButton(Forms.AutoMoveLogs.btnYes))
                   m.InsertDetected(card)
                   Assert.Equal("1 new log(s) in 1 dirs found in drive " & card & vbNewLine & "Do you want me to move them to your Log-Directory?", Forms.AutoMoveLogs.lblText.Text)
-                  Assert.Equal("(1 dirs / 1 logs)", m.lblLogsStat.Text)
+                  Assert.Equal("(1 dirs / 2 logs)", m.lblLogsStat.Text)
               End Sub)
         Assert.False(Directory.Exists(Path.Combine(card, "log", "20120601")))
         Assert.Equal(Path.Combine(card, "log"), File.ReadAllText(Path.Combine(logs, "20120601", "GPX", "GPS00002.GPX")))

@@ -41,15 +41,52 @@ Public Class GridViewTests
                   Assert.Equal(2L, grid.firstselected)
                   Assert.Equal(4L, grid.lastselected)
                   Assert.StartsWith("Player - Trackpoint #5/3-5", Forms.Player.Text)
+                  ' A unit change rebuilds the grid; the range stays and its rows are selected again.
+                  m.INCHToolStripMenuItem.PerformClick()
+                  Assert.Equal({2, 3, 4}, grid.gView.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Index).OrderBy(Function(i) i))
+                  Assert.Equal(2L, grid.firstselected)
+                  Assert.Equal(4L, grid.lastselected)
+                  Assert.StartsWith("Player - Trackpoint #5/3-5", Forms.Player.Text)
                   grid.gView.ClearSelection()
                   grid.gView.Rows(1).Selected = True
                   Assert.Equal(0L, grid.firstselected + grid.lastselected)
                   Assert.Equal(1L, m.SyncTime(m))
-                  ' A time set elsewhere selects the row.
-                  m.SyncTime(Forms.Player) = 3
-                  m.SyncTime(Forms.Player) = 2
-                  Assert.Equal({2}, grid.gView.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Index))
               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The test log's points ten times over: 60 rows, more than the grid shows at once.
+    ''' </summary>
+    Private Shared Function LongLog() As String
+        Dim text As String = File.ReadAllText(DataFile("flight.gpx"))
+        Dim first As Integer = text.IndexOf("<trkpt ")
+        Dim last As Integer = text.LastIndexOf("</trkpt>") + "</trkpt>".Length
+        Dim log As String = Path.Combine(Path.GetTempPath(), "long-" & Guid.NewGuid.ToString("N") & ".gpx")
+        File.WriteAllText(log, text.Substring(0, first) & String.Concat(Enumerable.Repeat(text.Substring(first, last - first), 10)) & text.Substring(last))
+        Return log
+    End Function
+
+    <Fact>
+    Public Sub ATimeSetElsewhereSelectsItsRowAndShowsIt()
+        Dim log As String = LongLog()
+        RunUI(Sub()
+                  Dim m As Main = StartMain()
+                  m.LoadGPXFile(log)
+                  Dim grid As GridView = OpenGrid(m)
+                  m.SyncTime(Forms.Player) = 30
+                  m.SyncTime(Forms.Player) = 50
+                  Pump()
+                  Assert.Equal({50}, grid.gView.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Index))
+                  Dim shown As Rectangle = grid.gView.GetRowDisplayRectangle(50, False)
+                  Assert.InRange(shown.Top, grid.gView.ColumnHeadersHeight, grid.gView.ClientSize.Height - shown.Height)
+                  ' A grid without columns has no rows to select.
+                  grid.tsbSelectValues.PerformClick()
+                  Forms.GridViewValues.btnNone.PerformClick()
+                  Forms.GridViewValues.OK_Button.PerformClick()
+                  m.SyncTime(Forms.Player) = 10
+                  Assert.Equal(10L, m.SyncTime(m))
+              End Sub)
+        File.Delete(log)
     End Sub
 
     <Fact>

@@ -107,13 +107,17 @@ Public Class MainWindowTests
         Dim root As String = Path.Combine(Path.GetTempPath(), "mkgpx-logs-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Path.Combine(root, "20120601", "GPX"))
         Directory.CreateDirectory(Path.Combine(root, "20120530", "GPX"))
+        Directory.CreateDirectory(Path.Combine(root, "20120529", "GPX"))
         Directory.CreateDirectory(Path.Combine(root, "notaday", "GPX"))
         File.Copy(DataFile("flight.gpx"), Path.Combine(root, "20120601", "GPX", "GPS00001.GPX"))
+        File.Copy(DataFile("flight.gpx"), Path.Combine(root, "20120601", "GPX", "GPS00002.GPX"))
+        File.Copy(DataFile("flight.gpx"), Path.Combine(root, "20120529", "GPX", "GPS00001.GPX"))
         RunUI(Sub()
                   StartMain().Close()
                   File.WriteAllText(Path.Combine(Application.StartupPath, "MK_GPXTool.ini"), "LogsDirectory=" & root & vbCrLf)
                   Dim m As Main = StartMain(keepConfig:=True)
-                  Assert.Equal("(2 dirs / 0 logs)", m.lblLogsStat.Text)
+                  ' The empty GPX folder's placeholder is no log.
+                  Assert.Equal("(3 dirs / 3 logs)", m.lblLogsStat.Text)
                   Dim day As TreeNode = m.TVLog.Nodes.Find("20120601", True).Single
                   Assert.Equal("2012", day.Parent.Parent.Text)
                   Assert.Equal("No GPX files found!", m.TVLog.Nodes.Find("20120530", True).Single.Nodes(0).Text)
@@ -122,7 +126,7 @@ Public Class MainWindowTests
                   ' The label opens the last log found.
                   Raise(m.lblLogsStat, "OnClick", EventArgs.Empty)
                   Assert.Equal(6, m.MKGPX.trk.trkseg.trkpt.Length)
-                  Assert.Equal(day.Nodes(0).Name, m.CurrentGPXFile)
+                  Assert.Equal(day.Nodes(day.Nodes.Count - 1).Name, m.CurrentGPXFile)
               End Sub)
         Directory.Delete(root, True)
     End Sub
