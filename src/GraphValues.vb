@@ -149,7 +149,7 @@ Public Class GraphValues
                     End If
                 Next
                 If Not a Then
-                    lwAvail.Items.Add(l.ToString, Main.GraphFlagsNames(l), l)
+                    lwAvail.Items.Add(Main.GraphFlagsNames(l), Main.GraphFlagsNames(l), l)
                 End If
                 a = False
             Next

@@ -260,14 +260,14 @@ Public Class GraphView
             origlowvalue = Math.Round(lowvalue, 2)
         End If
         ' Both branches give (high-low)/y. Example: 20..120 over y 235 gives about 0.4255. A zero
-        ' range makes y/0 infinite and Vy 0, which the plotting step skips dividing by. If the
-        ' range equals y exactly, neither branch runs and Vy keeps its previous value.
-        If highvalue - lowvalue > y Then
+        ' range makes y/0 infinite and Vy 0, which the plotting step skips dividing by.
+        If highvalue - lowvalue >= y Then
             Vy = (highvalue - lowvalue) / y
         ElseIf highvalue - lowvalue < y Then
             Vy = 1 / (y / (highvalue - lowvalue))
         End If
 
+        If pbV.Image IsNot Nothing Then pbV.Image.Dispose()
         pbV.Image = New Bitmap(pbV.Width, pbV.Height)
         Dim gv As Graphics = Graphics.FromImage(pbV.Image)
         Dim sf As New StringFormat
@@ -276,6 +276,7 @@ Public Class GraphView
         gv.DrawString(CStr(Math.Round(lowvalue, 0)), New Font("Tahoma", 7), Brushes.Magenta, pbV.Width, pbV.Height - 10, sf)
         ' Midpoint label, integer-divided after rounding the sum.
         gv.DrawString(CStr(CLng(Math.Round(highvalue + lowvalue)) \ 2), New Font("Tahoma", 7), Brushes.Magenta, pbV.Width, (pbV.Height - 13) / 2, sf)
+        If pbT.Image IsNot Nothing Then pbT.Image.Dispose()
         pbT.Image = New Bitmap(pbT.Width, pbT.Height)
         Dim gt As Graphics = Graphics.FromImage(pbT.Image)
         ' Ticks every 30 points, staying 30 points clear of the ends where the first and last
@@ -283,10 +284,10 @@ Public Class GraphView
         For i As Long = firstSeg + 30 To lastSeg - 30 Step 30
             ' Shifted left about 5 px per digit plus 3 so the label ends near its point.
             i1 = (xOffset + i - firstSeg) * (Tx / 10) - i.ToString.Length * 5 - 3
-            gt.DrawString(CStr(Math.Round(i, 0)), New Font("Tahoma", 7), Brushes.Magenta, i1, 0)
+            gt.DrawString(CStr(i + 1), New Font("Tahoma", 7), Brushes.Magenta, i1, 0)
         Next
         i1 = (xOffset) * (Tx / 10)
-        ' Indices are shown 1-based; the last label is right-aligned by sf.
+        ' Indices are shown 1-based, as above; the last label is right-aligned by sf.
         gt.DrawString(CStr(firstSeg + 1), New Font("Tahoma", 7), Brushes.Magenta, i1, 0)
         i1 = (lastSeg - firstSeg + 1 + xOffset) * (Tx / 10)
         gt.DrawString(CStr(lastSeg + 1), New Font("Tahoma", 7), Brushes.Magenta, i1, 0, sf)
@@ -362,6 +363,7 @@ Public Class GraphView
             End If
         Next
 
+        If pbGraph.Image IsNot Nothing Then pbGraph.Image.Dispose()
         pbGraph.Image = New Bitmap(pbGraph.Width, pbGraph.Height)
         Dim g As Graphics = Graphics.FromImage(pbGraph.Image)
         Dim P As Pen = New Pen(Color.FromArgb(200, 150, 255, 150), 1.0F)
@@ -369,14 +371,15 @@ Public Class GraphView
             g.SmoothingMode = SmoothingMode.AntiAlias
         End If
         Dim flagDraw As Boolean = False
+        P.Dispose()
         P = New Pen(Color.FromArgb(25, 25, 45))
         ' These two lines leave i1 as the pan in pixels minus the nearest whole multiple of the
-        ' grid step (one line per 30 points). The division rounds, so the result can be negative.
-        ' Example: Tx 10, xOffset 45 gives 1.5, rounded to 2, then 45 - 60 = -15.
-        i1 = xOffset * (Tx / 10) / Math.Round(30 * (Tx / 10), 0)
-        i1 = xOffset * (Tx / 10) - Math.Round(30 * (Tx / 10), 0) * i1
+        ' grid step (one line per 30 points, at least 1 px). The division rounds, so the result can
+        ' be negative. Example: Tx 10, xOffset 45 gives 1.5, rounded to 2, then 45 - 60 = -15.
+        i1 = xOffset * (Tx / 10) / Math.Max(1, Math.Round(30 * (Tx / 10), 0))
+        i1 = xOffset * (Tx / 10) - Math.Max(1, Math.Round(30 * (Tx / 10), 0)) * i1
         '#Vertial lines
-        For i As Integer = 0 + i1 To pbGraph.Width Step Math.Round(30 * (Tx / 10), 0)
+        For i As Integer = 0 + i1 To pbGraph.Width Step Math.Max(1, Math.Round(30 * (Tx / 10), 0))
             ' Negative starts from the rounding above fall left of the picture and are skipped.
             If i < 0 Then Continue For
             g.DrawLine(P, i, 0, i, pbGraph.Height)
@@ -385,6 +388,7 @@ Public Class GraphView
         '#horizontal lines
         For i As Integer = 1 To 9
             i1 = (pbGraph.Height / 10 * i) - 1
+            P.Dispose()
             If i = 5 Then
                 P = New Pen(Color.FromArgb(40, 40, 60))
             Else
@@ -552,6 +556,7 @@ Public Class GraphView
             If d <> 0 And Vy <> 0 Then d /= Vy
             d = y - d
             g.DrawLine(PB, New Point(0, d), New Point(x, d))
+            PB.Dispose()
         End If
         g.Dispose()
 

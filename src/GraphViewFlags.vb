@@ -69,7 +69,7 @@ Public Class GraphViewFlags
         SyncTime()
     End Sub
     Private Sub tsbSelectValues_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSelectValues.Click
-        Main._graphValues(Index).Left = Me.Left + Me.Width / 2 - Me.Width / 2
+        Main._graphValues(Index).Left = Me.Left + Me.Width / 2 - Main._graphValues(Index).Width / 2
         Main._graphValues(Index).Top = Me.Top + 30
         If Not Main._graphValues(Index).Visible Then
             Main._graphValues(Index).Show(Me)
@@ -119,6 +119,7 @@ Public Class GraphViewFlags
         ' Width is (lastSeg - firstSeg + 1) * Tx. Points 100 to 199 at Tx = 7 give 700 px.
         pbGraph.Width = (lastSeg + 1) * Tx - (Tx * firstSeg)
         'Create bitmaps for G
+        If pbV.Image IsNot Nothing Then pbV.Image.Dispose()
         pbV.Image = New Bitmap(pbV.Width, pbV.Height)
         Dim gpbV As Graphics = Graphics.FromImage(pbV.Image)
 
@@ -133,14 +134,15 @@ Public Class GraphViewFlags
             pbT.Top = Panel1.Height - pbT.Height
         End If
         Panel2.Top = pbT.Top + 2
+        If pbT.Image IsNot Nothing Then pbT.Image.Dispose()
         pbT.Image = New Bitmap(pbT.Width, pbT.Height)
 
         Dim gpbT As Graphics = Graphics.FromImage(pbT.Image)
-        ' Point numbers every 30 points. With i = 120 (3 digits) the label is shifted 3 * 5 + 3 =
-        ' 18 px left.
+        ' Point numbers every 30 points, 1-based and placed from the first drawn point. With i = 120
+        ' (3 digits) the label is shifted 3 * 5 + 3 = 18 px left.
         For i = firstSeg + 30 To lastSeg Step 30
             '                   i.ToString.Length * 5, gives the next change for the number of digits to avoid overlapping numbers
-            gpbT.DrawString(i, New Drawing.Font("Tahoma", 7), Brushes.Magenta, i * Tx - i.ToString.Length * 5 - 3, 0)
+            gpbT.DrawString(i + 1, New Drawing.Font("Tahoma", 7), Brushes.Magenta, (i - firstSeg) * Tx - i.ToString.Length * 5 - 3, 0)
         Next
         'General bottom lines
         Dim x As Integer
@@ -178,6 +180,7 @@ Public Class GraphViewFlags
         Next
         'Create Bitmap for pbGraph
 
+        If pbGraph.Image IsNot Nothing Then pbGraph.Image.Dispose()
         pbGraph.Image = New Bitmap(pbGraph.Width, pbGraph.Height)
         Dim gGraph As Graphics
         gGraph = Graphics.FromImage(pbGraph.Image)
@@ -500,9 +503,11 @@ Public Class GraphViewFlags
             If ((i + 1) * 10 >= mousey) And ((i + 1) * 10 <= mousey + 9) Then
                 Dim ColumnValue As Boolean = False
                 Dim ColumnTextValue As Boolean = False
+                Dim valueColumn As Integer
                 For j = 0 To GridView.gView.Columns.Count - 1
                     If GridView.gView.Columns(j).HeaderText = ErrorColumn Then
                         ColumnValue = True
+                        valueColumn = j
                     End If
                     ' Stops at the "(Text)" column when present, so that column is the one
                     ' scrolled into view.
@@ -512,6 +517,8 @@ Public Class GraphViewFlags
                     End If
                 Next
                 If ColumnValue Or ColumnTextValue Then
+                    ' Without the "(Text)" column the value column is scrolled into view.
+                    If Not ColumnTextValue Then j = valueColumn
                     GridView.gView.FirstDisplayedScrollingColumnIndex = j
                     CheckErrorFlag = True
                     Exit Function

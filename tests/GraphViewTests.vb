@@ -90,7 +90,52 @@ Public Class GraphViewTests
                   Assert.Equal(Array.IndexOf(m.DataValueNames, "ErrorCode(Text)"), Forms.GridView.gView.FirstDisplayedScrollingColumnIndex)
                   Mouse(flags.pbGraph, "OnMouseMove", MouseButtons.None, 3 * 7 + 2, errorRow * 10 + 4)
                   Assert.Equal("RC Signal lost", flags.lblErrorCode.Text)
+                  ' Without the text column the grid shows the flag's value column.
+                  Forms.GridView.tsbSelectValues.PerformClick()
+                  Forms.GridViewValues.lwSel.Items(Array.IndexOf(m.DataValueNames, "ErrorCode(Text)")).Selected = True
+                  Forms.GridViewValues.btnRemove.PerformClick()
+                  Forms.GridViewValues.OK_Button.PerformClick()
+                  Forms.GridView.gView.FirstDisplayedScrollingColumnIndex = 0
+                  Mouse(flags.pbGraph, "OnMouseUp", MouseButtons.Left, 3 * 7 + 2, errorRow * 10 + 4)
+                  Assert.Equal(Array.IndexOf(m.DataValueNames, "ErrorCode"), Forms.GridView.gView.FirstDisplayedScrollingColumnIndex)
               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FlagPointNumbersStartAtTheFirstSelectedPoint()
+        Dim log As String = LongLog()
+        RunUI(Sub()
+                  Dim m As Main = StartMain()
+                  m.LoadGPXFile(log)
+                  m.tsbOpenGridView.PerformClick()
+                  m.tsbStatusFlagsGraph.PerformClick()
+                  Pump()
+                  Forms.GridView.gView.Rows(59).Selected = True
+                  Forms.GridView.gView.Rows(10).Selected = True
+                  Dim strip As Bitmap = Forms.GraphViewFlags.pbT.Image
+                  Dim inked = Function(x0 As Integer) Enumerable.Range(x0, 14).Any(Function(x) Enumerable.Range(0, strip.Height).Any(Function(y) strip.GetPixel(x, y).A > 0))
+                  ' Point 41 (index 40) is the 31st drawn point, 30 cells of 7 px from the left; its
+                  ' label ends there.
+                  Assert.True(inked(30 * 7 - 13))
+                  Assert.False(inked(40 * 7 - 13))
+              End Sub)
+        File.Delete(log)
+    End Sub
+
+    <Fact>
+    Public Sub FitXDrawsATrackWithManyMorePointsThanPixels()
+        Dim log As String = LongLog(1200)
+        RunUI(Sub()
+                  Dim m As Main = StartMain()
+                  m.LoadGPXFile(log)
+                  m.ToolStripMenuItemGW1.PerformClick()
+                  Dim g As GraphView = m._graphView(0)
+                  g.Width = 150
+                  Pump(1500)
+                  g.tsbFitX.PerformClick()
+                  Assert.Equal(g.pbGraph.Width, g.pbGraph.Image.Width)
+              End Sub)
+        File.Delete(log)
     End Sub
 
 End Class

@@ -54,18 +54,6 @@ Public Class GridViewTests
               End Sub)
     End Sub
 
-    ''' <summary>
-    ''' The test log's points ten times over: 60 rows, more than the grid shows at once.
-    ''' </summary>
-    Private Shared Function LongLog() As String
-        Dim text As String = File.ReadAllText(DataFile("flight.gpx"))
-        Dim first As Integer = text.IndexOf("<trkpt ")
-        Dim last As Integer = text.LastIndexOf("</trkpt>") + "</trkpt>".Length
-        Dim log As String = Path.Combine(Path.GetTempPath(), "long-" & Guid.NewGuid.ToString("N") & ".gpx")
-        File.WriteAllText(log, text.Substring(0, first) & String.Concat(Enumerable.Repeat(text.Substring(first, last - first), 10)) & text.Substring(last))
-        Return log
-    End Function
-
     <Fact>
     Public Sub ATimeSetElsewhereSelectsItsRowAndShowsIt()
         Dim log As String = LongLog()

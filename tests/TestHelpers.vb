@@ -95,6 +95,18 @@ Friend Module TestHelpers
     End Function
 
     ''' <summary>
+    ''' The test log's points copies times over; ten give 60 rows, more than the grid shows at once.
+    ''' </summary>
+    Function LongLog(Optional ByVal copies As Integer = 10) As String
+        Dim text As String = File.ReadAllText(DataFile("flight.gpx"))
+        Dim first As Integer = text.IndexOf("<trkpt ")
+        Dim last As Integer = text.LastIndexOf("</trkpt>") + "</trkpt>".Length
+        Dim log As String = Path.Combine(Path.GetTempPath(), "long-" & Guid.NewGuid.ToString("N") & ".gpx")
+        File.WriteAllText(log, text.Substring(0, first) & String.Concat(Enumerable.Repeat(text.Substring(first, last - first), copies)) & text.Substring(last))
+        Return log
+    End Function
+
+    ''' <summary>
     ''' Raises a mouse event (OnMouseDown, OnMouseUp, OnMouseMove) on a control as a user's mouse would.
     ''' </summary>
     Sub Mouse(ByVal control As Control, ByVal handler As String, ByVal button As MouseButtons, ByVal x As Integer, ByVal y As Integer)
