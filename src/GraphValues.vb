@@ -68,8 +68,10 @@ Public Class GraphValues
     End Sub
 
     Private Sub GraphValues_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Only a close by the user is turned into hiding; the program's exit or a shutdown goes on.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         ' Closing is cancelled and routed through OK, so the form is only hidden and can be shown
-        ' again; closing by any means applies the choice.
+        ' again; closing it by hand applies the choice.
         e.Cancel = True
         OK_Button_Click()
     End Sub

@@ -24,6 +24,8 @@ Public Class GraphView
     End Sub
 
     Private Sub GraphView_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Only a close by the user is turned into hiding; the program's exit or a shutdown goes on.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         ' Closing only hides the form, so this instance, its Index and zoom state survive for
         ' reopening.
         e.Cancel = True
@@ -229,7 +231,7 @@ Public Class GraphView
                                 Case 0
                                     v = Main.MKGPX.trk.trkseg.trkpt(i).ext.TargetDistance
                                 Case 1
-                                    v = Main.MKGPX.trk.trkseg.trkpt(i).ext.TargetDistance / 10
+                                    v = Main.MKGPX.trk.trkseg.trkpt(i).ext.TargetDistance / 100
                                 Case 2
                                     v = Math.Round(Main.MKGPX.trk.trkseg.trkpt(i).ext.TargetDistance * 0.0328083, 2)
                             End Select
@@ -509,7 +511,7 @@ Public Class GraphView
                             Case 0
                                 d = Main.MKGPX.trk.trkseg.trkpt(i).ext.TargetDistance
                             Case 1
-                                d = Main.MKGPX.trk.trkseg.trkpt(i).ext.TargetDistance / 10
+                                d = Main.MKGPX.trk.trkseg.trkpt(i).ext.TargetDistance / 100
                             Case 2
                                 d = Math.Round(Main.MKGPX.trk.trkseg.trkpt(i).ext.TargetDistance * 0.0328083, 2)
                         End Select

@@ -17,6 +17,8 @@ Public Class GridView
     Public suspend As Boolean
 
     Private Sub GridView_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Only a close by the user is turned into hiding; the program's exit or a shutdown goes on.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         'Don't close window, just hide it
         e.Cancel = True
         Me.Visible = False

@@ -34,6 +34,8 @@ Public Class GridViewValues
     End Sub
 
     Private Sub GridViewRows_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        ' Only a close by the user is turned into hiding; the program's exit or a shutdown goes on.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         ' Cancelling keeps the form alive and only hides it, so both lists keep the user's choice
         ' between openings. Closing with the window button applies the choice just like OK.
         e.Cancel = True

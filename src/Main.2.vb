@@ -84,44 +84,45 @@ Partial Public Class Main
         End Get
         Set(ByVal value As String())
             With Map
-                ' Slots 0 to 3 are compared as numbers, so they must hold numeric text. The click
-                ' handlers are called with Nothing as the event args, so they must not read e.
-                If value(0) = 0 Then
+                ' Slots 0, 1 and 3 are compared as text, so an empty slot (nothing was checked)
+                ' picks nothing; slot 2 must hold numeric text. The click handlers are called with
+                ' Nothing as the event args, so they must not read e.
+                If value(0) = "0" Then
                     .QuadToolStripMenuItem_Click(Me, Nothing)
-                ElseIf value(0) = 1 Then
+                ElseIf value(0) = "1" Then
                     .QuadXToolStripMenuItem_Click(Me, Nothing)
-                ElseIf value(0) = 2 Then
+                ElseIf value(0) = "2" Then
                     .Y6ToolStripMenuItem_Click(Me, Nothing)
-                ElseIf value(0) = 3 Then
+                ElseIf value(0) = "3" Then
                     .HexaToolStripMenuItem_Click(Me, Nothing)
-                ElseIf value(0) = 4 Then
+                ElseIf value(0) = "4" Then
                     .OctoToolStripMenuItem_Click(Me, Nothing)
-                ElseIf value(0) = 5 Then
+                ElseIf value(0) = "5" Then
                     .CustomToolStripMenuItem_Click(Me, Nothing)
                 End If
 
-                If value(1) = 0 Then
+                If value(1) = "0" Then
                     .FullToolStripMenuItem_Click(Me, Nothing)
-                ElseIf value(1) = 1 Then
+                ElseIf value(1) = "1" Then
                     .NoneToolStripMenuItem_Click(Me, Nothing)
-                ElseIf value(1) = 2 Then
+                ElseIf value(1) = "2" Then
                     .PaintToolStripMenuItem_Click(Me, Nothing)
-                ElseIf value(1) = 3 Then
+                ElseIf value(1) = "3" Then
                     .TrailToolStripMenuItem_Click(Me, Nothing)
                 End If
 
                 ' An index outside the list throws, while -1 clears the selection.
                 .tscbTrailLength.SelectedIndex = value(2)
 
-                If value(3) = 0 Then
+                If value(3) = "0" Then
                     .HybrideToolStripMenuItem_Click(Me, Nothing)
-                ElseIf value(3) = 1 Then
+                ElseIf value(3) = "1" Then
                     .SatToolStripMenuItem_Click(Me, Nothing)
-                ElseIf value(3) = 2 Then
+                ElseIf value(3) = "2" Then
                     .MapToolStripMenuItem_Click(Me, Nothing)
-                ElseIf value(3) = 3 Then
+                ElseIf value(3) = "3" Then
                     .TerrainToolStripMenuItem_Click(Me, Nothing)
-                ElseIf value(3) = 4 Then
+                ElseIf value(3) = "4" Then
                     .NoMapToolStripMenuItem_Click(Me, Nothing)
                 End If
 

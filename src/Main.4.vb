@@ -173,10 +173,10 @@ Partial Public Class Main
 
             ' An empty track (length 0) makes this integer division throw DivideByZeroException,
             ' so an empty log ends in the Catch message rather than a summary.
-            TotalWattage = CLng(TotalWattage) \ MKGPX.trk.trkseg.trkpt.Length - 1
+            TotalWattage = CLng(TotalWattage) \ MKGPX.trk.trkseg.trkpt.Length
             For j As Integer = 0 To 11
-                _TotalMotor(j) = _TotalMotor(j) / MKGPX.trk.trkseg.trkpt.Length - 1
-                _TotalMotorTemp(j) = _TotalMotorTemp(j) / MKGPX.trk.trkseg.trkpt.Length - 1
+                _TotalMotor(j) = _TotalMotor(j) / MKGPX.trk.trkseg.trkpt.Length
+                _TotalMotorTemp(j) = _TotalMotorTemp(j) / MKGPX.trk.trkseg.trkpt.Length
             Next
 
             txtStats.Text &= "MK Version:  " & MKGPX.metatata.desc & vbNewLine & vbNewLine
@@ -198,37 +198,37 @@ Partial Public Class Main
                     ' UNIT 0 shows the raw logged units, 1 metric, 2 imperial. Any other value
                     ' prints none of these lines.
                     Case 0
-                        txtStats.Text &= "Elevation(GPS)  : " & _MinHeight & "  " & Math.Round(TotalHeight / (MKGPX.trk.trkseg.trkpt.Length - 1), 2) & "  " & _MaxHeight & " m" & vbNewLine
-                        txtStats.Text &= "Altitude(Barom.): " & _MinBaroHeight & "  " & Math.Round(CDbl(TotalBaroHeight) / CDbl(MKGPX.trk.trkseg.trkpt.Length - 1), 2) & "  " & MaxBaroHeight & " (1=5cm)" & vbNewLine
-                        txtStats.Text &= "Vertical speed:   " & _MinVertSpeedLong & "    " & Math.Round(CDbl(TotalVertSpeed) / CDbl(MKGPX.trk.trkseg.trkpt.Length - 1), 2) & "  " & _MaxVertSpeedLong & " cm/s" & vbNewLine
+                        txtStats.Text &= "Elevation(GPS)  : " & _MinHeight & "  " & Math.Round(TotalHeight / MKGPX.trk.trkseg.trkpt.Length, 2) & "  " & _MaxHeight & " m" & vbNewLine
+                        txtStats.Text &= "Altitude(Barom.): " & _MinBaroHeight & "  " & Math.Round(CDbl(TotalBaroHeight) / CDbl(MKGPX.trk.trkseg.trkpt.Length), 2) & "  " & MaxBaroHeight & " (1=5cm)" & vbNewLine
+                        txtStats.Text &= "Vertical speed:   " & _MinVertSpeedLong & "    " & Math.Round(CDbl(TotalVertSpeed) / CDbl(MKGPX.trk.trkseg.trkpt.Length), 2) & "  " & _MaxVertSpeedLong & " cm/s" & vbNewLine
                         txtStats.Text &= "Max speed:        " & MaxSpeed & " cm/s" & vbNewLine
                         txtStats.Text &= "Max target dist.: " & _MaxDistance & " cm" & vbNewLine & vbNewLine
 
                     Case 1
-                        txtStats.Text &= "Elevation(GPS)  : " & _MinHeight & "  " & Math.Round(TotalHeight / (MKGPX.trk.trkseg.trkpt.Length - 1), 2) & "  " & _MaxHeight & " m" & vbNewLine
+                        txtStats.Text &= "Elevation(GPS)  : " & _MinHeight & "  " & Math.Round(TotalHeight / MKGPX.trk.trkseg.trkpt.Length, 2) & "  " & _MaxHeight & " m" & vbNewLine
                         ' Barometric units are 5 cm each, so a raw 200 gives 200 * 5 / 100 = 10 m.
-                        txtStats.Text &= "Altitude(Barom.): " & _MinBaroHeight * 5 / 100 & "  " & Math.Round(CDbl(TotalBaroHeight) / CDbl(MKGPX.trk.trkseg.trkpt.Length - 1) * 5 / 100, 2) & "  " & MaxBaroHeight * 5 / 100 & " m" & vbNewLine
-                        txtStats.Text &= "Vertical speed  : " & _MinVertSpeedLong / 100 & "  " & Math.Round(CDbl(CDbl(TotalVertSpeed) / CDbl(MKGPX.trk.trkseg.trkpt.Length) - 1) / 100, 2) & "  " & _MaxVertSpeedLong / 100 & " m/s" & vbNewLine
+                        txtStats.Text &= "Altitude(Barom.): " & _MinBaroHeight * 5 / 100 & "  " & Math.Round(CDbl(TotalBaroHeight) / CDbl(MKGPX.trk.trkseg.trkpt.Length) * 5 / 100, 2) & "  " & MaxBaroHeight * 5 / 100 & " m" & vbNewLine
+                        txtStats.Text &= "Vertical speed  : " & _MinVertSpeedLong / 100 & "  " & Math.Round(CDbl(CDbl(TotalVertSpeed) / CDbl(MKGPX.trk.trkseg.trkpt.Length)) / 100, 2) & "  " & _MaxVertSpeedLong / 100 & " m/s" & vbNewLine
                         ' cm/s to km/h: 1000 cm/s * 3.6 / 100 = 36 km/h.
                         txtStats.Text &= "Max speed       : " & Math.Round(MaxSpeed * 3.6 / 100, 1) & " km/h" & vbNewLine
-                        txtStats.Text &= "Max target dist.: " & _MaxDistance / 10 & " m" & vbNewLine & vbNewLine
+                        txtStats.Text &= "Max target dist.: " & _MaxDistance / 100 & " m" & vbNewLine & vbNewLine
 
                     Case 2
-                        txtStats.Text &= "Elevation(GPS)  : " & Math.Round(_MinHeight * 3.28083, 2) & "  " & Math.Round(TotalHeight / (MKGPX.trk.trkseg.trkpt.Length - 1) * 3.28083, 2) & "  " & Math.Round(_MaxHeight * 3.28083, 2) & " ft" & vbNewLine
+                        txtStats.Text &= "Elevation(GPS)  : " & Math.Round(_MinHeight * 3.28083, 2) & "  " & Math.Round(TotalHeight / MKGPX.trk.trkseg.trkpt.Length * 3.28083, 2) & "  " & Math.Round(_MaxHeight * 3.28083, 2) & " ft" & vbNewLine
                         ' Raw units go to cm via * 5, then to ft via 0.0328083, so a raw 200 gives
                         ' 32.81 ft.
-                        txtStats.Text &= "Altitude(Barom.): " & Math.Round(_MinBaroHeight * 5 * 0.0328083, 2) & "  " & Math.Round((CDbl(TotalBaroHeight) / CDbl(MKGPX.trk.trkseg.trkpt.Length) - 1) * 5 * 0.0328083, 2) & "  " & Math.Round(MaxBaroHeight * 5 * 0.0328083, 2) & " ft" & vbNewLine
-                        txtStats.Text &= "Vertical speed  : " & Math.Round(_MinVertSpeedLong * 0.0328084, 2) & "  " & Math.Round(((CDbl(TotalVertSpeed) / CDbl(MKGPX.trk.trkseg.trkpt.Length)) - 1) * 0.0328084, 2) & "  " & Math.Round(_MaxVertSpeedLong * 0.0328084, 2) & " ft/s" & vbNewLine
+                        txtStats.Text &= "Altitude(Barom.): " & Math.Round(_MinBaroHeight * 5 * 0.0328083, 2) & "  " & Math.Round((CDbl(TotalBaroHeight) / CDbl(MKGPX.trk.trkseg.trkpt.Length)) * 5 * 0.0328083, 2) & "  " & Math.Round(MaxBaroHeight * 5 * 0.0328083, 2) & " ft" & vbNewLine
+                        txtStats.Text &= "Vertical speed  : " & Math.Round(_MinVertSpeedLong * 0.0328084, 2) & "  " & Math.Round((CDbl(TotalVertSpeed) / CDbl(MKGPX.trk.trkseg.trkpt.Length)) * 0.0328084, 2) & "  " & Math.Round(_MaxVertSpeedLong * 0.0328084, 2) & " ft/s" & vbNewLine
                         ' cm/s to mph: 1000 cm/s * 2.236936 / 100 = 22.4 mph.
                         txtStats.Text &= "Max speed       : " & Math.Round(MaxSpeed * 2.236936 / 100, 1) & " mph" & vbNewLine
                         txtStats.Text &= "Max target dist.: " & _MaxDistance * 0.0328083 & " ft" & vbNewLine & vbNewLine
                 End Select
 
-                txtStats.Text &= "Sats:        " & _MinSats & "  " & Math.Round(_TotalSats / MKGPX.trk.trkseg.trkpt.Length - 1, 0) & "  " & _MaxSats & " (min/avg/max)" & vbNewLine & vbNewLine
+                txtStats.Text &= "Sats:        " & _MinSats & "  " & Math.Round(_TotalSats / MKGPX.trk.trkseg.trkpt.Length, 0) & "  " & _MaxSats & " (min/avg/max)" & vbNewLine & vbNewLine
 
                 ' Show voltage and current stats
                 txtStats.Text &= "Voltage:    min. " & _MinVoltage & ", max. " & _MaxVoltage & " V" & vbNewLine
-                txtStats.Text &= "Current:    " & _MinCurrent & "  " & Math.Round(_TotalCurrent / MKGPX.trk.trkseg.trkpt.Length - 1, 0) & "  " & _MaxCurrent & " A" & vbNewLine
+                txtStats.Text &= "Current:    " & _MinCurrent & "  " & Math.Round(_TotalCurrent / MKGPX.trk.trkseg.trkpt.Length, 0) & "  " & _MaxCurrent & " A" & vbNewLine
                 txtStats.Text &= "Wattage:    " & Math.Round(_MinWattage, 0) & "  " & TotalWattage & "  " & _MaxWattage & " W" & vbNewLine
                 txtStats.Text &= "Capacity:   " & MKGPX.trk.trkseg.trkpt(MKGPX.trk.trkseg.trkpt.Length - 1).ext.Capacity & " mAh" & vbNewLine & vbNewLine
                 'end Show voltage and current stats
@@ -238,12 +238,12 @@ Partial Public Class Main
                 Dim _MotorInfo As String
                 For j As Integer = 0 To 11
                     ' A motor whose summed current is zero comes out of the division above as
-                    ' exactly -1, so such motors are left out of the list.
-                    If _TotalMotor(j) = -1 Then
+                    ' exactly 0, so such motors are left out of the list.
+                    If _TotalMotor(j) = 0 Then
                         Continue For
                     End If
                     Dim _tmp As String = Math.Round(_TotalMotorTemp(j), 0)
-                    ' A temperature sum of zero likewise rounds to -1 and is shown as 0.
+                    ' An average that rounds to -1 is shown as 0.
                     If _tmp = "-1" Then
                         _tmp = "0"
                     End If

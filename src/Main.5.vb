@@ -43,6 +43,7 @@ Partial Public Class Main
             Do Until path <> "" And System.IO.Directory.Exists(path)
                 Dim result As DialogResult = CType(MsgBox("Can not access or find directory:" & vbCrLf & FBDlog.SelectedPath, MsgBoxStyle.RetryCancel, "MK GPXTool error"), DialogResult)
                 If result = DialogResult.Cancel Then
+                    TimerResetStatusText.Enabled = True
                     Exit Sub
                 End If
             Loop
@@ -50,9 +51,9 @@ Partial Public Class Main
             Dim subdirs() As System.IO.DirectoryInfo = di.GetDirectories("*.*")
             Dim count As Long = 0
             For Each subdir As System.IO.DirectoryInfo In subdirs
-                ' Percentage of subfolders as a fraction of the total, e.g. 4 subfolders and count
+                ' Percentage of subfolders as a fraction of the total, e.g. 4 subfolders at position
                 ' 2 give 100 / 4 * 2 = 50.
-                tsPb.Value = CInt(100 / subdirs.Length * count)
+                tsPb.Value = CInt(100 / subdirs.Length * Array.IndexOf(subdirs, subdir))
                 ' Only a folder named like yyyyMMdd that contains a GPX subfolder is kept.
                 If System.IO.Directory.Exists(subdir.FullName & "\GPX") And IsDateDir(subdir.FullName) Then
                     'assume datadir

@@ -447,7 +447,8 @@ Partial Public Class Main
             For Each Entry As String In FileSystemEntry
                 Dim newdst As String
                 If System.IO.Directory.Exists(Entry) Then
-                    CopyDirectory(Entry, dst + System.IO.Path.GetFileName(Entry))
+                    ' A subfolder that fails fails the whole copy, so nothing is deleted.
+                    If Not CopyDirectory(Entry, dst + System.IO.Path.GetFileName(Entry)) Then Return False
                 Else
                     ' On a name clash GetNextFileName chooses another name and only its file name
                     ' part is used. Otherwise newdst is Entry, which keeps the source file name.

@@ -152,6 +152,8 @@ Public Class Map
     End Sub
 
     Private Sub Course_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Only a close by the user is turned into hiding; the program's exit or a shutdown goes on.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         ' The form is hidden rather than closed, so the same instance and its state stay in use.
         e.Cancel = True 'Cancel close
         Visible = False 'and hide instead

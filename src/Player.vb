@@ -155,6 +155,8 @@ Public Class Player
     End Sub
 
     Private Sub Player_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Only a close by the user is turned into hiding; the program's exit or a shutdown goes on.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         ' Cancelling the close and hiding keeps this instance alive, so it can be shown again with
         ' its speed and loop settings intact.
         e.Cancel = True

@@ -30,6 +30,8 @@ Public Class VirtualOSD
 #End Region
 
     Private Sub VirtualOSD_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Only a close by the user is turned into hiding; the program's exit or a shutdown goes on.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         ' Closing only pauses and hides, so the form, the loaded video and the sync marks survive
         ' for the next showing.
         If tsbPlay.Text = "Pause" Then tsbPlay_Click(Me, Nothing)

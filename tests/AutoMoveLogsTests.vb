@@ -24,6 +24,14 @@ Public Class AutoMoveLogsTests
         Assert.Equal(Path.Combine(temp, "card"), File.ReadAllText(Path.Combine(gpx, "GPS00044.GPX")))
         Assert.Equal(Path.Combine(temp, "logs"), File.ReadAllText(Path.Combine(gpx, "GPS00042.GPX")))
         Assert.Equal(Path.Combine(temp, "card"), File.ReadAllText(Path.Combine(gpx, "track_1.GPX")))
+        ' A day folder that cannot be made, here for a file of its name, fails the whole copy.
+        File.WriteAllText(Path.Combine(temp, "logs", "20120602"), "")
+        Directory.CreateDirectory(Path.Combine(temp, "card", "20120602", "GPX"))
+        RunUI(Sub()
+                  Dim m As Main = StartMain()
+                  AnswerWhenShown(AddressOf CloseMessageBox)
+                  Assert.False(m.CopyDirectory(Path.Combine(temp, "card"), Path.Combine(temp, "logs")))
+              End Sub)
         Directory.Delete(temp, True)
     End Sub
 

@@ -91,6 +91,10 @@ Public Class GridViewTests
                   picker.OK_Button.PerformClick()
                   Assert.False(picker.Visible)
                   Assert.Equal({"Servo", "ErrorCode"}, grid.gView.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText))
+                  ' The program's exit is not held up.
+                  Dim closing As New FormClosingEventArgs(CloseReason.ApplicationExitCall, False)
+                  Raise(picker, "OnFormClosing", closing)
+                  Assert.False(closing.Cancel)
                   grid.ExportCSV(csv)
               End Sub)
         Dim lines() As String = File.ReadAllLines(csv)

@@ -37,12 +37,19 @@ Public Class MainWindowTests
                   m.BorderlessGraphViewsToolStripMenuItem.PerformClick()
                   Forms.Map.NoMapToolStripMenuItem_Click(Nothing, Nothing)
                   Forms.Map.TrailToolStripMenuItem_Click(Nothing, Nothing)
+                  ' No copter icon checked leaves its slot empty.
+                  For Each icon In {Forms.Map.QuadToolStripMenuItem, Forms.Map.QuadXToolStripMenuItem, Forms.Map.Y6ToolStripMenuItem, Forms.Map.HexaToolStripMenuItem, Forms.Map.OctoToolStripMenuItem, Forms.Map.CustomToolStripMenuItem}
+                      icon.Checked = False
+                  Next
                   Forms.Player.Visible = True
                   Forms.Player.Location = New Point(120, 130)
                   m.ExitToolStripMenuItem.PerformClick()
               End Sub)
         RunUI(Sub()
+                  Dim errorBox As System.Windows.Forms.Timer = AnswerWhenShown(AddressOf CloseMessageBox)
                   Dim m As Main = StartMain(keepConfig:=True)
+                  Assert.True(errorBox.Enabled)
+                  errorBox.Dispose()
                   Assert.Equal(2, m.UNIT)
                   Assert.True(m.INCHToolStripMenuItem.Checked)
                   Assert.Equal("Units(INCH)", m.tsddbUnits.Text)
@@ -94,6 +101,14 @@ Public Class MainWindowTests
         RunUI(Sub()
                   Dim m As Main = StartWithLog()
                   Assert.Contains("Max speed       : 36 km/h", m.txtStats.Text)
+                  ' Averages are the sums over all six points divided by six.
+                  Assert.Contains("Elevation(GPS)  : 525.1  527.6  530.1 m", m.txtStats.Text)
+                  Assert.Contains("Vertical speed  : -0.2  -0.2  0 m/s", m.txtStats.Text)
+                  Assert.Contains("Max target dist.: 5 m", m.txtStats.Text)
+                  Assert.Contains("Sats:        9  10  10 (min/avg/max)", m.txtStats.Text)
+                  Assert.Contains("Current:    12.4  12  12.4 A", m.txtStats.Text)
+                  Assert.Contains("Wattage:    190  192  195.92 W", m.txtStats.Text)
+                  Assert.Contains("Motor1: 3.1  3.1  3.1 A       Temp: 41  41  41 °C", m.txtStats.Text)
                   m.INCHToolStripMenuItem.PerformClick()
                   Assert.Contains("Max speed       : 22.4 mph", m.txtStats.Text)
                   m.RAWToolStripMenuItem.PerformClick()

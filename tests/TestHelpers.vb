@@ -121,15 +121,27 @@ Friend Module TestHelpers
 
     ''' <summary>
     ''' Answers the next showing of a modal window as a user would: answer gets the window once
-    ''' it is shown and returns True when it has answered.
+    ''' it is shown and returns True when it has answered. Disposing the returned timer stops
+    ''' waiting.
     ''' </summary>
-    Sub AnswerWhenShown(ByVal answer As Func(Of Boolean))
+    Function AnswerWhenShown(ByVal answer As Func(Of Boolean)) As System.Windows.Forms.Timer
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    If answer() Then timer.Dispose()
                                End Sub
         timer.Start()
-    End Sub
+        Return timer
+    End Function
+
+    ''' <summary>
+    ''' Closes a shown message box as its button would; for AnswerWhenShown.
+    ''' </summary>
+    Function CloseMessageBox() As Boolean
+        Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm" AndAlso f.Visible)
+        If box Is Nothing Then Return False
+        box.Close()
+        Return True
+    End Function
 
     ''' <summary>
     ''' Answers the next showing of a file dialog with file, as typing its name and pressing Open.
