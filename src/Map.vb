@@ -116,7 +116,7 @@ Public Class Map
         If SatToolStripMenuItem.Checked Then
             paramMapStyle = "satellite"
         ElseIf MapToolStripMenuItem.Checked Then
-            paramMapStyle = "roadmap "
+            paramMapStyle = "roadmap"
         ElseIf TerrainToolStripMenuItem.Checked Then
             paramMapStyle = "terrain"
         Else
@@ -135,7 +135,7 @@ Public Class Map
         Me.UseWaitCursor = True
 
         'Background image for window dragging
-        pbCourse.Image = New Bitmap(pbCopterPos.Width, pbCopterPos.Height)
+        pbCourse.Image = New Bitmap(pbCourse.Width, pbCourse.Height)
 
         ' The requested image size is the picture box size. For map styles RestrictSize caps it at
         ' 640x640.
@@ -192,7 +192,7 @@ Public Class Map
         m_l = Rad2Deg(Math.Atan(Math.Sinh(ttm)))
 
         'zoom from pixel
-        tpw = maxlon - minlon / pbCourse.Width
+        tpw = (maxlon - minlon) / pbCourse.Width
 
         'zoom from coordinates
         tdwb = Math.Log(Math.Tan(Math.PI * (0.25 + maxlat / 360))) - Math.Log(Math.Tan(Math.PI * (0.25 + m_l / 360)))
@@ -662,18 +662,19 @@ Public Class Map
             End If
 
             g.DrawLine(p, x, y, activeX, activeY)
+            p.Dispose()
 
             x = activeX
             y = activeY
 
             i += 1
             ' The exit is tested after the increment. The point at lastselected, or at the last
-            ' index Length-1, is not drawn.
+            ' index Length-1, is not drawn; the one point of a one-point track is.
             If Not GridView.firstselected = Nothing And Not GridView.lastselected = Nothing Then
                 If i = GridView.lastselected Then
                     Exit Do
                 End If
-            ElseIf i = Main.MKGPX.trk.trkseg.trkpt.Length - 1 Then
+            ElseIf i >= Main.MKGPX.trk.trkseg.trkpt.Length - 1 Then
                 Exit Do
             End If
 
@@ -859,7 +860,7 @@ Public Class Map
                 If i = GridView.lastselected Then
                     Exit Do
                 End If
-            ElseIf i = Main.MKGPX.trk.trkseg.trkpt.Length - 1 Then
+            ElseIf i >= Main.MKGPX.trk.trkseg.trkpt.Length - 1 Then
                 Exit Do
             End If
 
@@ -1333,14 +1334,16 @@ Public Class Map
                 ' Image.FromFile keeps the file open while the image is in use.
                 CustomIcon = System.Drawing.Image.FromFile(System.IO.Path.Combine(Application.StartupPath, "CustomIcon.png"))
             End If
-            ' Custom is enabled even without the file. Choosing it then leaves CustomIcon as
-            ' Nothing and the click handler returns early.
-            CustomToolStripMenuItem.Enabled = True
+            ' Custom can be chosen only when the file is there.
+            CustomToolStripMenuItem.Enabled = CustomIcon IsNot Nothing
 
         Catch ex As Exception
             MsgBox("Error loading custom Icon: " & vbNewLine & ex.Message, MsgBoxStyle.Critical)
         End Try
-        If CustomToolStripMenuItem.Checked Then
+        If CustomToolStripMenuItem.Checked And CustomIcon Is Nothing Then
+            ' A saved custom choice whose file is gone takes the default icon.
+            QuadToolStripMenuItem_Click(Me, Nothing)
+        ElseIf CustomToolStripMenuItem.Checked Then
             pbCopterPos.Image = CustomIcon
             tsdbCopterIcon.Image = GetCopterIcon(CustomIcon)
         End If
@@ -1390,6 +1393,9 @@ Public Class Map
 
         'Draw current copter pos to picture
         Dim g_icon As Graphics = Graphics.FromImage(icon)
+        ' The custom icon is kept for later turns; any other shown image is this timer's or a
+        ' resource copy.
+        If pbCopterPos.Image IsNot Nothing AndAlso pbCopterPos.Image IsNot CustomIcon Then pbCopterPos.Image.Dispose()
         pbCopterPos.Image = OSD.RotateImage(icon, rotateCopter)
         'Cleanup
         icon.Dispose()

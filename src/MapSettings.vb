@@ -33,9 +33,9 @@ Public Class MapSettings
 
     Private Sub btnOpenColorDialog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenColorDialog.Click
         ' If the picker is cancelled, Color keeps its previous value, so the panel stays
-        ' unchanged.
+        ' unchanged. The picker has no alpha, so the slider's is kept.
         Me.ColorDialog1.ShowDialog(Me)
-        Panel1.BackColor = Me.ColorDialog1.Color
+        Panel1.BackColor = System.Drawing.Color.FromArgb(tbAlpha.Value, Me.ColorDialog1.Color)
     End Sub
 
     Private Sub tbAlpha_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbAlpha.ValueChanged

@@ -26,6 +26,7 @@ Public Class OSD
         Dim pbcriteria As Double
         ' All coordinates below assume this 640x480 canvas. The Zoom picture box scales it to the
         ' form.
+        If pbOSD.Image IsNot Nothing Then pbOSD.Image.Dispose()
         pbOSD.Image = New Bitmap(640, 480)
         g = Graphics.FromImage(pbOSD.Image)
         g.InterpolationMode = InterpolationMode.High
@@ -41,10 +42,10 @@ Public Class OSD
         g.DrawImage(My.Resources.BAT, 10, 29)
         DrawString(Main.MKGPX.trk.trkseg.trkpt(settime).ext.Capacity & " mAh", 31, 27)
         Select Case Main.UNIT
-            Case 0 'Metric
+            Case 0 'Raw
                 DrawString("Ele: " & Round(CInt(Main.MKGPX.trk.trkseg.trkpt(settime).ele), 1) & " m", 480, 27)
                 DrawString("Alt: " & Round(CInt(Main.MKGPX.trk.trkseg.trkpt(settime).ext.Altimeter(0)), 1) & " (1=5cm)", 480, 50)
-                DrawString("Spd: " & Main.MKGPX.trk.trkseg.trkpt(settime).ext.GroundSpeed & " m/s", 480, 73)
+                DrawString("Spd: " & Main.MKGPX.trk.trkseg.trkpt(settime).ext.GroundSpeed & " cm/s", 480, 73)
             Case 1 'Metric / eV
                 DrawString("Ele: " & Round(CInt(Main.MKGPX.trk.trkseg.trkpt(settime).ele), 1) & " m", 480, 27)
                 DrawString("Alt: " & Round((CInt(Main.MKGPX.trk.trkseg.trkpt(settime).ext.Altimeter(0)) * 5) / 100, 1) & " m", 480, 50)
@@ -208,7 +209,7 @@ Public Class OSD
         Dim p3 As New Point(552, (239 + (dvert * pbcriteria)) + 7)
         Dim p4 As New Point(552, (239 + (dvert * pbcriteria)) - 7)
         Dim pts() As Point = {p1, p2, p3, p4}
-        g.FillPolygon(New SolidBrush(Color.White), pts)
+        g.FillPolygon(Brushes.White, pts)
         ' The sign is flipped back, so the number shows the converted log value.
         DrawString(Format(Round(-dvert, 1), "0.0"), 550, 239 + (dvert * pbcriteria) - 13, sFormat)
 
@@ -228,6 +229,7 @@ Public Class OSD
         End Select
         ' The speed tape uses the same 4.4 px per unit layout as altitude, mirrored to the left.
         g.DrawLine(whitepen, 74, 100, 74, CSng(240 + speed * 4.4))
+        ScaleL.Dispose()
         ScaleL = New Pen(Color.White, 2)
         ScaleL.DashPattern = New Single() {1, 21, 1, 21}
         For i = 69 To 73 Step 1
@@ -289,7 +291,9 @@ Public Class OSD
         Next
         ' The helper centre (180, 200) plus the offset (140, 40) lands on the aircraft symbol at
         ' (320, 240). Roll therefore turns the ladder about that point.
-        g.DrawImage(RotateImage(bap, roll), 140, 40, 360, 400)
+        Dim rotated As Image = RotateImage(bap, roll)
+        g.DrawImage(rotated, 140, 40, 360, 400)
+        rotated.Dispose()
         bap.Dispose()
         hp.Dispose()
 
@@ -363,6 +367,7 @@ Public Class OSD
         End If
         g.Dispose()
         sFormat.Dispose()
+        whitepen.Dispose()
     End Sub
     ''' <summary>
     ''' Four copies offset 1 px diagonally form a halo, so the text stays readable over any picture.
@@ -423,6 +428,7 @@ Public Class OSD
             hp.DrawLine(whitepen, 88, y, 88, y - 10)
             hp.DrawLine(whitepen, 272, y, 272, y - 10)
         End If
+        whitepen.Dispose()
     End Sub
     ''' <summary>
     ''' Rotates about the image centre by moving the origin there, rotating and moving it back. The

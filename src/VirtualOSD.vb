@@ -64,8 +64,8 @@ Public Class VirtualOSD
             tbTime.Maximum = 10
             tbTime.Value = 0
             ' Marks live next to the video as <name>.sync, with startSync on the first line and
-            ' endSync on the second. A line that doesn't convert to Double throws into the empty
-            ' Catch, which skips the button enabling below.
+            ' endSync on the second. A line that doesn't convert to Double throws into the Catch,
+            ' which skips the button enabling below.
             If System.IO.File.Exists(Path.GetDirectoryName(OpenFileDialog1.FileName) & "\" & Path.GetFileNameWithoutExtension(OpenFileDialog1.FileName) & ".sync") Then
                 fs = New FileStream(Path.GetDirectoryName(OpenFileDialog1.FileName) & "\" & Path.GetFileNameWithoutExtension(OpenFileDialog1.FileName) & ".sync", FileMode.Open, FileAccess.Read)
                 sr = New StreamReader(fs)
@@ -78,12 +78,17 @@ Public Class VirtualOSD
                 tsbPlayFromSync.Enabled = False
             End If
             ' A newly opened file must be loaded through URL on the next Play rather than replayed
-            ' from position 0.
+            ' from position 0 or resumed from a pause of the old one.
             alreadyPlayed = False
+            videopaused = False
             btnSyncEnd.Enabled = True
             btnSyncStart.Enabled = True
             tsbSaveSync.Enabled = True
         Catch ex As Exception
+            ' The sync file is let go, and the new video still loads on the next Play.
+            If sr IsNot Nothing Then sr.Close()
+            alreadyPlayed = False
+            videopaused = False
         End Try
     End Sub
 
@@ -292,7 +297,7 @@ Public Class VirtualOSD
             fs.Close()
             tsbSaveSync.Text = "Save sync"
         Catch ex As Exception
-
+            MsgBox("Error saving sync:" & vbNewLine & ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub
@@ -324,6 +329,8 @@ Public Class VirtualOSD
             Else
                 AxWMP.URL = OpenFileDialog1.FileName
                 alreadyPlayed = True
+                ' Loading starts at 0, so the mark is sought again.
+                AxWMP.Ctlcontrols.currentPosition = startSync
             End If
         End If
         Timer1.Enabled = True

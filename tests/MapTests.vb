@@ -103,6 +103,9 @@ Public Class MapTests
                   map.SatToolStripMenuItem.PerformClick()
                   Pump(5000, Function() Not map.isUpdatingMap)
                   Assert.Equal(Color.FromArgb(46, 64, 46).ToArgb, CType(map.pbCourse.BackgroundImage, Bitmap).GetPixel(5, 5).ToArgb)
+                  map.MapToolStripMenuItem.PerformClick()
+                  Pump(5000, Function() Not map.isUpdatingMap)
+                  Assert.Equal(Color.FromArgb(242, 239, 233).ToArgb, CType(map.pbCourse.BackgroundImage, Bitmap).GetPixel(5, 5).ToArgb)
                   map.NoMapToolStripMenuItem.PerformClick()
                   Assert.Null(map.pbCourse.BackgroundImage)
                   Assert.Equal(map.backColorNoMap, map.pbCourse.BackColor)
@@ -157,12 +160,37 @@ Public Class MapTests
             icon.Save(iconFile, Imaging.ImageFormat.Png)
         End Using
         RunUI(Sub()
-                  StartMain()
+                  Dim m As Main = StartMain()
                   Forms.Map.CustomToolStripMenuItem.PerformClick()
                   Assert.True(Forms.Map.CustomToolStripMenuItem.Checked)
                   Assert.Equal(30, Forms.Map.pbCopterPos.Image.Width)
+                  m.Close()
               End Sub)
         File.Delete(iconFile)
+        ' Without the file Custom cannot be chosen, and a saved choice of it takes the default icon.
+        RunUI(Sub()
+                  StartMain(keepConfig:=True)
+                  Assert.False(Forms.Map.CustomToolStripMenuItem.Enabled)
+                  Assert.True(Forms.Map.QuadToolStripMenuItem.Checked)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AOnePointLogDrawsItsPathAndWaypoints()
+        Dim text As String = File.ReadAllText(DataFile("flight.gpx"))
+        Dim log As String = Path.Combine(Path.GetTempPath(), "one-" & Guid.NewGuid.ToString("N") & ".gpx")
+        File.WriteAllText(log, text.Substring(0, text.IndexOf("</trkpt>") + "</trkpt>".Length) & text.Substring(text.LastIndexOf("</trkpt>") + "</trkpt>".Length))
+        RunUI(Sub()
+                  Dim m As Main = StartMain()
+                  m.LoadGPXFile(log)
+                  Dim map As Map = OpenMap(m)
+                  ' The full path is drawn to its end, so the load finishes.
+                  Assert.True(map.FullToolStripMenuItem.Checked)
+                  Assert.False(map.tsLoadProgress.Visible)
+                  map.tsbDrawWaypoints.PerformClick()
+                  Assert.NotNull(map.pbCourse.Image)
+              End Sub)
+        File.Delete(log)
     End Sub
 
 End Class

@@ -3,10 +3,13 @@ Imports MK_GPXTool
 Public Class VirtualOSDTests
 
     ''' <summary>
-    ''' A video file as far as its RIFF main header goes: 40 ms per frame, 250 frames, 10 s.
+    ''' A video file as far as its RIFF main header goes: 40 ms per frame, 250 frames, 10 s. It
+    ''' gets a folder of its own, as Mono's file dialog can hang closing over a folder of pictures.
     ''' </summary>
     Private Shared Function WriteVideo() As String
-        Dim video As String = Path.Combine(Path.GetTempPath(), "flight-" & Guid.NewGuid.ToString("N") & ".avi")
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "mkgpx-video-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(folder)
+        Dim video As String = Path.Combine(folder, "flight.avi")
         Using w As New BinaryWriter(File.Create(video))
             w.Write("RIFF".ToCharArray) : w.Write(4 + 12 + 8 + 56) : w.Write("AVI ".ToCharArray)
             w.Write("LIST".ToCharArray) : w.Write(4 + 8 + 56) : w.Write("hdrl".ToCharArray)
@@ -66,6 +69,10 @@ Public Class VirtualOSDTests
                   Assert.Equal(1.0, osd.startSync)
                   Assert.Equal(6.0, osd.endSync)
                   Assert.True(osd.tsbPlayFromSync.Enabled)
+                  ' Playing from the mark first loads the video there.
+                  osd.tsbPlayFromSync.PerformClick()
+                  Assert.InRange(osd.AxWMP.Ctlcontrols.currentPosition, 1.0, 1.5)
+                  osd.tsbPlay.PerformClick()
                   ' The sync detail moves each point by a tenth and seeks by 0.05 s while paused.
                   Raise(osd.lblTimeCode, "OnClick", EventArgs.Empty)
                   Dim detail As OSDSync = Forms.OSDSync
@@ -79,9 +86,16 @@ Public Class VirtualOSDTests
                   osd.AxWMP.Ctlcontrols.currentPosition = 2
                   detail.btnSeekPlus.PerformClick()
                   Assert.Equal(2.05, osd.AxWMP.Ctlcontrols.currentPosition, 3)
+                  ' Another video whose sync file does not read is played from its file.
+                  Dim other As String = WriteVideo()
+                  File.WriteAllLines(Path.ChangeExtension(other, ".sync"), {"start", "end"})
+                  AnswerFileDialog(osd.OpenFileDialog1, other)
+                  osd.tsbOpenVideo.PerformClick()
+                  osd.tsbPlay.PerformClick()
+                  Assert.Equal(other, osd.AxWMP.URL)
+                  Directory.Delete(Path.GetDirectoryName(other), True)
               End Sub)
-        File.Delete(video)
-        File.Delete(Path.ChangeExtension(video, ".sync"))
+        Directory.Delete(Path.GetDirectoryName(video), True)
     End Sub
 
 End Class

@@ -84,7 +84,7 @@ Public Module MapServer
         If width < 1 Or height < 1 Or width > 4096 Or height > 4096 Then Return Nothing
         Using image As New Bitmap(width, height)
             Using g As Graphics = Graphics.FromImage(image)
-                g.Clear(MapColor((query("maptype") & "").Trim))
+                g.Clear(MapColor(query("maptype") & ""))
             End Using
             Using png As New MemoryStream
                 image.Save(png, Imaging.ImageFormat.Png)
