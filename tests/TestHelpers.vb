@@ -145,8 +145,11 @@ Friend Module TestHelpers
 
     ''' <summary>
     ''' Answers the next showing of a file dialog with file, as typing its name and pressing Open.
+    ''' The dialog opens in the file's folder: Mono's dialog refuses any name while the folder it
+    ''' was last in is gone.
     ''' </summary>
     Sub AnswerFileDialog(ByVal dialog As FileDialog, ByVal file As String)
+        dialog.InitialDirectory = Path.GetDirectoryName(file)
         Dim field = Function(name As String) GetType(FileDialog).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)
         AnswerWhenShown(Function()
                             Dim form As Form = field("form")

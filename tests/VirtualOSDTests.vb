@@ -3,13 +3,14 @@ Imports MK_GPXTool
 Public Class VirtualOSDTests
 
     ''' <summary>
-    ''' A video file as far as its RIFF main header goes: 40 ms per frame, 250 frames, 10 s. It
-    ''' gets a folder of its own, as Mono's file dialog can hang closing over a folder of pictures.
+    ''' A video file as far as its RIFF main header goes: 40 ms per frame, 250 frames, 10 s. Videos
+    ''' go to a folder that stays: Mono's file dialog can hang closing over a folder of pictures,
+    ''' and it opens next in the folder it was last in.
     ''' </summary>
     Private Shared Function WriteVideo() As String
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "mkgpx-video-" & Guid.NewGuid.ToString("N"))
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "mkgpx-videos")
         Directory.CreateDirectory(folder)
-        Dim video As String = Path.Combine(folder, "flight.avi")
+        Dim video As String = Path.Combine(folder, "flight-" & Guid.NewGuid.ToString("N") & ".avi")
         Using w As New BinaryWriter(File.Create(video))
             w.Write("RIFF".ToCharArray) : w.Write(4 + 12 + 8 + 56) : w.Write("AVI ".ToCharArray)
             w.Write("LIST".ToCharArray) : w.Write(4 + 8 + 56) : w.Write("hdrl".ToCharArray)
@@ -93,9 +94,11 @@ Public Class VirtualOSDTests
                   osd.tsbOpenVideo.PerformClick()
                   osd.tsbPlay.PerformClick()
                   Assert.Equal(other, osd.AxWMP.URL)
-                  Directory.Delete(Path.GetDirectoryName(other), True)
+                  File.Delete(other)
+                  File.Delete(Path.ChangeExtension(other, ".sync"))
               End Sub)
-        Directory.Delete(Path.GetDirectoryName(video), True)
+        File.Delete(video)
+        File.Delete(Path.ChangeExtension(video, ".sync"))
     End Sub
 
 End Class
