@@ -378,10 +378,11 @@ Public Class GraphView
         ' These two lines leave i1 as the pan in pixels minus the nearest whole multiple of the
         ' grid step (one line per 30 points, at least 1 px). The division rounds, so the result can
         ' be negative. Example: Tx 10, xOffset 45 gives 1.5, rounded to 2, then 45 - 60 = -15.
-        i1 = xOffset * (Tx / 10) / Math.Max(1, Math.Round(30 * (Tx / 10), 0))
-        i1 = xOffset * (Tx / 10) - Math.Max(1, Math.Round(30 * (Tx / 10), 0)) * i1
+        Dim gridStep As Double = Math.Max(1, Math.Round(30 * (Tx / 10), 0))
+        i1 = xOffset * (Tx / 10) / gridStep
+        i1 = xOffset * (Tx / 10) - gridStep * i1
         '#Vertial lines
-        For i As Integer = 0 + i1 To pbGraph.Width Step Math.Max(1, Math.Round(30 * (Tx / 10), 0))
+        For i As Integer = 0 + i1 To pbGraph.Width Step gridStep
             ' Negative starts from the rounding above fall left of the picture and are skipped.
             If i < 0 Then Continue For
             g.DrawLine(P, i, 0, i, pbGraph.Height)

@@ -243,10 +243,6 @@ Partial Public Class Main
                         Continue For
                     End If
                     Dim _tmp As String = Math.Round(_TotalMotorTemp(j), 0)
-                    ' An average that rounds to -1 is shown as 0.
-                    If _tmp = "-1" Then
-                        _tmp = "0"
-                    End If
                     ' Motor current is logged in 0.1 A, so a raw 153 shows as 15.3.
                     _MotorInfo = "Motor" & j + 1 & ": " & Format(_MinMotor(j) / 10, "0.0") & "  " & Format(Math.Round(_TotalMotor(j) / 10, 1), "0.0") & "  " & Format(_MaxMotor(j) / 10, "0.0") & " A"
                     Select Case UNIT

@@ -56,6 +56,10 @@ Public Class VirtualOSD
         If dres = Windows.Forms.DialogResult.Cancel Then Exit Sub
         If tsbPlay.Text = "Pause" Then tsbStop_Click(Me, Nothing)
         AxWMP.currentPlaylist.clear()
+        ' A newly opened file must be loaded through URL on the next Play rather than replayed
+        ' from position 0 or resumed from a pause of the old one, even when its sync file fails.
+        alreadyPlayed = False
+        videopaused = False
         Dim fs As FileStream
         Dim sr As StreamReader
         Try
@@ -77,18 +81,12 @@ Public Class VirtualOSD
             Else
                 tsbPlayFromSync.Enabled = False
             End If
-            ' A newly opened file must be loaded through URL on the next Play rather than replayed
-            ' from position 0 or resumed from a pause of the old one.
-            alreadyPlayed = False
-            videopaused = False
             btnSyncEnd.Enabled = True
             btnSyncStart.Enabled = True
             tsbSaveSync.Enabled = True
         Catch ex As Exception
-            ' The sync file is let go, and the new video still loads on the next Play.
+            ' The sync file is let go.
             If sr IsNot Nothing Then sr.Close()
-            alreadyPlayed = False
-            videopaused = False
         End Try
     End Sub
 
