@@ -145,9 +145,10 @@ Partial Public Class Main
 
     'Startzeit ermitteln
     Private Function GetFlightStart(ByVal file As String) As DateTime
+        Dim gfsTrack As FileStream = Nothing
         Try
             Dim gtTime As Date
-            Dim gfsTrack As New FileStream(file, FileMode.Open, FileAccess.Read, FileShare.Read)
+            gfsTrack = New FileStream(file, FileMode.Open, FileAccess.Read, FileShare.Read)
             Dim gtrTrack As New StreamReader(gfsTrack, System.Text.Encoding.UTF8)
             Dim zeile As String = ""
             Dim u As Boolean = False
@@ -171,6 +172,9 @@ Partial Public Class Main
             Return gtTime
         Catch ex As Exception
             Return Nothing
+        Finally
+            ' The early return and a time that does not read let go of the file too.
+            If gfsTrack IsNot Nothing Then gfsTrack.Close()
         End Try
     End Function
 

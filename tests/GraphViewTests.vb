@@ -18,6 +18,10 @@ Public Class GraphViewTests
                   Assert.True(m.GraphViewsMst.Visible)
                   m.ToolStripMenuItem4.PerformClick()
                   Assert.True(m._graphView(3).Visible)
+                  ' A shutdown is not held up.
+                  Dim closing As New FormClosingEventArgs(CloseReason.WindowsShutDown, False)
+                  Raise(m._graphView(3), "OnFormClosing", closing)
+                  Assert.False(closing.Cancel)
                   m.CloseAllToolStripMenuItem.PerformClick()
                   Assert.False(m._graphView(2).Visible)
               End Sub)

@@ -136,8 +136,17 @@ Public Class MainWindowTests
                   Dim day As TreeNode = m.TVLog.Nodes.Find("20120601", True).Single
                   Assert.Equal("2012", day.Parent.Parent.Text)
                   Assert.Equal("No GPX files found!", m.TVLog.Nodes.Find("20120530", True).Single.Nodes(0).Text)
+                  ' Logs whose start time is missing or does not read are listed and let go of.
+                  Dim noTime As String = Path.Combine(root, "20120601", "GPX", "GPS00003.GPX")
+                  Dim badTime As String = Path.Combine(root, "20120601", "GPX", "GPS00004.GPX")
+                  File.WriteAllText(noTime, "<gpx>" & vbLf)
+                  File.WriteAllText(badTime, "<time>not a time</time>" & vbLf)
                   m.TVLog.SelectedNode = day
                   Assert.Contains("GPS00001.GPX - ", m.txtStats.Text)
+                  Assert.Contains("GPS00003.GPX - No GPS Time found!", m.txtStats.Text)
+                  Assert.Contains("GPS00004.GPX - No GPS Time found!", m.txtStats.Text)
+                  File.Open(noTime, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
+                  File.Open(badTime, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
                   ' The label opens the last log found.
                   Raise(m.lblLogsStat, "OnClick", EventArgs.Empty)
                   Assert.Equal(6, m.MKGPX.trk.trkseg.trkpt.Length)
