@@ -58,8 +58,7 @@ Public Class GridViewTests
     Public Sub ATimeSetElsewhereSelectsItsRowAndShowsIt()
         Dim log As String = LongLog()
         RunUI(Sub()
-                  Dim m As Main = StartMain()
-                  m.LoadGPXFile(log)
+                  Dim m As Main = StartWithLog(log)
                   Dim grid As GridView = OpenGrid(m)
                   m.SyncTime(Forms.Player) = 30
                   m.SyncTime(Forms.Player) = 50

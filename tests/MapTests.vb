@@ -181,8 +181,7 @@ Public Class MapTests
         Dim log As String = Path.Combine(Path.GetTempPath(), "one-" & Guid.NewGuid.ToString("N") & ".gpx")
         File.WriteAllText(log, text.Substring(0, text.IndexOf("</trkpt>") + "</trkpt>".Length) & text.Substring(text.LastIndexOf("</trkpt>") + "</trkpt>".Length))
         RunUI(Sub()
-                  Dim m As Main = StartMain()
-                  m.LoadGPXFile(log)
+                  Dim m As Main = StartWithLog(log)
                   Dim map As Map = OpenMap(m)
                   ' The full path is drawn to its end, so the load finishes.
                   Assert.True(map.FullToolStripMenuItem.Checked)

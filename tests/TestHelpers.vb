@@ -87,6 +87,9 @@ Friend Module TestHelpers
         Return m
     End Function
 
+    ''' <summary>
+    ''' Starts the program with a log from data, or with a log at a full path such as LongLog's.
+    ''' </summary>
     Function StartWithLog(Optional ByVal name As String = "flight.gpx") As Main
         Dim m As Main = StartMain()
         m.LoadGPXFile(DataFile(name))
