@@ -5,8 +5,8 @@
 Public Class Map
     Private CustomIcon As Image 'Custom copter icon
     Private ReadOnly PixelTileSize As Double 'Tile size in pixels
-    Private ReadOnly DegreesToRadiansRatio As Double
     Private ReadOnly RadiansToDegreesRatio As Double
+    Private ReadOnly DegreesToRadiansRatio As Double
     Private PixelGlobeCenter As PointF 'Center pixel of the Globe
     Private XPixelsToDegreesRatio As Double 'Horizontal pixels per degree
     Private YPixelsToRadiansRatio As Double 'Vertical pixels per radian
@@ -44,10 +44,8 @@ Public Class Map
     Public Sub New()
         InitializeComponent()
         PixelTileSize = 256
-        ' Named as FromPixelToCoordinates and FromCoordinatesToPixel use them: the first turns
-        ' radians into degrees, the second degrees into radians.
-        DegreesToRadiansRatio = 180 / Math.PI
-        RadiansToDegreesRatio = Math.PI / 180
+        RadiansToDegreesRatio = 180 / Math.PI
+        DegreesToRadiansRatio = Math.PI / 180
         ' Slots 0 to 60 hold the trail, the longest trail length being 60.
         ReDim lastx(60)
         ReDim lasty(60)
@@ -287,15 +285,13 @@ Public Class Map
         Dim cpx As Integer = pbCourse.Width / 2
         Dim cpy As Integer = pbCourse.Height / 2
 
-        ' This local shadows the field of the same name. FromCoordinatesToPixel still reads the
-        ' field. The local holds the pixel of the map centre (avgLon/avgLat), so the point's
-        ' offset from it is added to the picture centre. Example: a point projecting 30 px east of
-        ' the centre lands at Width/2 + 30.
-        Dim PixelGlobeCenter As PointF = FromCoordinatesToPixel((avgLon), (avgLat))
-        Dim PixelMapCenter As PointF = FromCoordinatesToPixel(vlon, vlat)
+        ' The point's offset from the pixel of the map centre (avgLon/avgLat) is added to the
+        ' picture centre. Example: a point projecting 30 px east of the centre lands at Width/2 + 30.
+        Dim PixelMapCenter As PointF = FromCoordinatesToPixel(avgLon, avgLat)
+        Dim PixelPosition As PointF = FromCoordinatesToPixel(vlon, vlat)
 
-        cpx = CInt(cpx + PixelMapCenter.X - PixelGlobeCenter.X)
-        cpy = CInt(cpy + PixelMapCenter.Y - PixelGlobeCenter.Y)
+        cpx = CInt(cpx + PixelPosition.X - PixelMapCenter.X)
+        cpy = CInt(cpy + PixelPosition.Y - PixelMapCenter.Y)
 
         'if user zoomed or moves map
         If zoomedOrMoved Then
@@ -602,11 +598,11 @@ Public Class Map
             activeX = pbCourse.Width / 2
             activeY = pbCourse.Height / 2
 
-            Dim PixelGlobeCenter As PointF = FromCoordinatesToPixel(avgLon, avgLat)
-            Dim PixelMapCenter As PointF = FromCoordinatesToPixel(lon, lat)
+            Dim PixelMapCenter As PointF = FromCoordinatesToPixel(avgLon, avgLat)
+            Dim PixelPosition As PointF = FromCoordinatesToPixel(lon, lat)
 
-            activeX = CInt(activeX + PixelMapCenter.X - PixelGlobeCenter.X)
-            activeY = CInt(activeY + PixelMapCenter.Y - PixelGlobeCenter.Y)
+            activeX = CInt(activeX + PixelPosition.X - PixelMapCenter.X)
+            activeY = CInt(activeY + PixelPosition.Y - PixelMapCenter.Y)
 
             newcolor = pathColor
 
@@ -833,11 +829,11 @@ Public Class Map
             activeX = pbCourse.Width / 2
             activeY = pbCourse.Height / 2
 
-            Dim PixelGlobeCenter As PointF = FromCoordinatesToPixel(avgLon, avgLat)
-            Dim PixelMapCenter As PointF = FromCoordinatesToPixel(lon, lat)
+            Dim PixelMapCenter As PointF = FromCoordinatesToPixel(avgLon, avgLat)
+            Dim PixelPosition As PointF = FromCoordinatesToPixel(lon, lat)
 
-            activeX = CInt(activeX + PixelMapCenter.X - PixelGlobeCenter.X)
-            activeY = CInt(activeY + PixelMapCenter.Y - PixelGlobeCenter.Y)
+            activeX = CInt(activeX + PixelPosition.X - PixelMapCenter.X)
+            activeY = CInt(activeY + PixelPosition.Y - PixelMapCenter.Y)
 
             active = Main.MKGPX.trk.trkseg.trkpt(i).ext.WP(0)
 
@@ -1029,9 +1025,9 @@ Public Class Map
         vY -= e.Y
 
         ' map center in pixel
-        Dim PixelGlobeCenter As PointF = FromCoordinatesToPixel(avgLon, avgLat)
-        vX += PixelGlobeCenter.X
-        vY = PixelGlobeCenter.Y - vY
+        Dim PixelMapCenter As PointF = FromCoordinatesToPixel(avgLon, avgLat)
+        vX += PixelMapCenter.X
+        vY = PixelMapCenter.Y - vY
 
         Dim MousePos As Double() = FromPixelToCoordinates(New PointF(vX, vY))
 
@@ -1047,7 +1043,7 @@ Public Class Map
         Dim x As Double = Math.Round(PixelGlobeCenter.X + (lon * XPixelsToDegreesRatio))
         ' Sine is clamped to ±0.9999 so the Mercator log stays finite near the poles. Rows are
         ' rounded to whole pixels, and northern points get smaller y because of the negated ratio.
-        Dim f As Double = Math.Min(Math.Max(Math.Sin(lat * RadiansToDegreesRatio), -0.9999), 0.9999)
+        Dim f As Double = Math.Min(Math.Max(Math.Sin(lat * DegreesToRadiansRatio), -0.9999), 0.9999)
         Dim y As Double = Math.Round(PixelGlobeCenter.Y + 0.5 * Math.Log((1 + f) / (1 - f)) * -(YPixelsToRadiansRatio))
         Dim point As New PointF(Convert.ToSingle(x), Convert.ToSingle(y))
 
@@ -1065,7 +1061,7 @@ Public Class Map
         Dim lon As Double = (pixel.X - PixelGlobeCenter.X) / XPixelsToDegreesRatio
         ' Inverse of FromCoordinatesToPixel. Note the result order is {latitude, longitude}, while
         ' FromCoordinatesToPixel takes (lon, lat).
-        Dim lat As Double = (2 * Math.Atan(Math.Exp((pixel.Y - PixelGlobeCenter.Y) / -(YPixelsToRadiansRatio))) - Math.PI / 2) * DegreesToRadiansRatio
+        Dim lat As Double = (2 * Math.Atan(Math.Exp((pixel.Y - PixelGlobeCenter.Y) / -(YPixelsToRadiansRatio))) - Math.PI / 2) * RadiansToDegreesRatio
 
         Dim c(1) As Double
         c(0) = lat
