@@ -69,8 +69,7 @@ Partial Public Class Main
             Dim i As Integer
 
             Dim FCFlagErrorCount(30) As Integer
-            Dim FCFlagsCount(7) As Integer
-            Dim NAZE_ConfirmedYawCount(2) As Integer
+            Dim SpecialFCFlagsCount(2) As Integer
             ' Minima start at 999 so the first reading replaces them. Maxima and totals start at
             ' 0, so if every reading is negative the maximum shown is 0.
             For j As Integer = 0 To 11
@@ -146,13 +145,13 @@ Partial Public Class Main
                     If MKGPX.trk.trkseg.trkpt(i).ext.FCFlags2(0) <> "" Then
                         ' (value And mask) = mask is true only when every bit of the mask is set.
                         If (CInt(MKGPX.trk.trkseg.trkpt(i).ext.FCFlags2(0).Replace("0x", "&H")) And ErrorCodesBits(4)) = ErrorCodesBits(4) Then
-                            NAZE_ConfirmedYawCount(0) += 1
+                            SpecialFCFlagsCount(0) += 1
                         End If
                         If (CInt(MKGPX.trk.trkseg.trkpt(i).ext.FCFlags2(0).Replace("0x", "&H")) And ErrorCodesBits(5)) = ErrorCodesBits(5) Then
-                            NAZE_ConfirmedYawCount(1) += 1
+                            SpecialFCFlagsCount(1) += 1
                         End If
                         If (CInt(MKGPX.trk.trkseg.trkpt(i).ext.FCFlags2(1).Replace("0x", "&H")) And ErrorCodesBits(2)) = ErrorCodesBits(2) Then
-                            NAZE_ConfirmedYawCount(2) += 1
+                            SpecialFCFlagsCount(2) += 1
                         End If
                     End If
 
@@ -208,7 +207,7 @@ Partial Public Class Main
                         txtStats.Text &= "Elevation(GPS)  : " & _MinHeight & "  " & Math.Round(TotalHeight / MKGPX.trk.trkseg.trkpt.Length, 2) & "  " & _MaxHeight & " m" & vbNewLine
                         ' Barometric units are 5 cm each, so a raw 200 gives 200 * 5 / 100 = 10 m.
                         txtStats.Text &= "Altitude(Barom.): " & _MinBaroHeight * 5 / 100 & "  " & Math.Round(CDbl(TotalBaroHeight) / CDbl(MKGPX.trk.trkseg.trkpt.Length) * 5 / 100, 2) & "  " & MaxBaroHeight * 5 / 100 & " m" & vbNewLine
-                        txtStats.Text &= "Vertical speed  : " & _MinVertSpeedLong / 100 & "  " & Math.Round(CDbl(CDbl(TotalVertSpeed) / CDbl(MKGPX.trk.trkseg.trkpt.Length)) / 100, 2) & "  " & _MaxVertSpeedLong / 100 & " m/s" & vbNewLine
+                        txtStats.Text &= "Vertical speed  : " & _MinVertSpeedLong / 100 & "  " & Math.Round(CDbl(TotalVertSpeed) / CDbl(MKGPX.trk.trkseg.trkpt.Length) / 100, 2) & "  " & _MaxVertSpeedLong / 100 & " m/s" & vbNewLine
                         ' cm/s to km/h: 1000 cm/s * 3.6 / 100 = 36 km/h.
                         txtStats.Text &= "Max speed       : " & Math.Round(MaxSpeed * 3.6 / 100, 1) & " km/h" & vbNewLine
                         txtStats.Text &= "Max target dist.: " & _MaxDistance / 100 & " m" & vbNewLine & vbNewLine
@@ -242,7 +241,7 @@ Partial Public Class Main
                     If _TotalMotor(j) = 0 Then
                         Continue For
                     End If
-                    Dim _tmp As String = Math.Round(_TotalMotorTemp(j), 0)
+                    Dim _AvgMotorTemp As String = Math.Round(_TotalMotorTemp(j), 0)
                     ' Motor current is logged in 0.1 A, so a raw 153 shows as 15.3.
                     _MotorInfo = "Motor" & j + 1 & ": " & Format(_MinMotor(j) / 10, "0.0") & "  " & Format(Math.Round(_TotalMotor(j) / 10, 1), "0.0") & "  " & Format(_MaxMotor(j) / 10, "0.0") & " A"
                     Select Case UNIT
@@ -250,11 +249,11 @@ Partial Public Class Main
                             ' Space() pads the current part out to column 30 so the temperature
                             ' columns line up. A label longer than 30 characters would give Space
                             ' a negative count and throw.
-                            txtStats.Text &= _MotorInfo & Space(30 - _MotorInfo.Length) & "Temp: " & _MinMotorTemp(j) & "  " & _tmp & "  " & _MaxMotorTemp(j) & " °C" & vbNewLine
+                            txtStats.Text &= _MotorInfo & Space(30 - _MotorInfo.Length) & "Temp: " & _MinMotorTemp(j) & "  " & _AvgMotorTemp & "  " & _MaxMotorTemp(j) & " °C" & vbNewLine
                         Case 2
                             ' Fahrenheit is 1.8 * C + 32, so 50 °C shows as 122 °F. The string
-                            ' _tmp is converted implicitly for the multiplication.
-                            txtStats.Text &= _MotorInfo & Space(30 - _MotorInfo.Length) & "Temp: " & Math.Round((1.8 * _MinMotorTemp(j)) + 32) & "  " & Math.Round((1.8 * _tmp) + 32) & "  " & Math.Round((1.8 * _MaxMotorTemp(j)) + 32) & " °F" & vbNewLine
+                            ' _AvgMotorTemp is converted implicitly for the multiplication.
+                            txtStats.Text &= _MotorInfo & Space(30 - _MotorInfo.Length) & "Temp: " & Math.Round((1.8 * _MinMotorTemp(j)) + 32) & "  " & Math.Round((1.8 * _AvgMotorTemp) + 32) & "  " & Math.Round((1.8 * _MaxMotorTemp(j)) + 32) & " °F" & vbNewLine
                     End Select
 
                 Next
@@ -309,27 +308,27 @@ Partial Public Class Main
                     End If
                 Next
 
-                If NAZE_ConfirmedYawCount(0) > 0 Then
+                If SpecialFCFlagsCount(0) > 0 Then
                     If Not FoundErrors Then
                         txtStats.Text &= "Errors / warnings:"
                     End If
-                    txtStats.Text &= vbNewLine & "FC-Flag """ & FCFlagsStrings(4) & """ (4) occured " & NAZE_ConfirmedYawCount(0) & " times!"
+                    txtStats.Text &= vbNewLine & "FC-Flag """ & FCFlagsStrings(4) & """ (4) occured " & SpecialFCFlagsCount(0) & " times!"
                     FoundErrors = True
                 End If
 
-                If NAZE_ConfirmedYawCount(1) > 0 Then
+                If SpecialFCFlagsCount(1) > 0 Then
                     If Not FoundErrors Then
                         txtStats.Text &= "Errors / warnings:"
                     End If
-                    txtStats.Text &= vbNewLine & "FC-Flag """ & FCFlagsStrings(5) & """ (5) occured " & NAZE_ConfirmedYawCount(1) & " times!"
+                    txtStats.Text &= vbNewLine & "FC-Flag """ & FCFlagsStrings(5) & """ (5) occured " & SpecialFCFlagsCount(1) & " times!"
                     FoundErrors = True
                 End If
 
-                If NAZE_ConfirmedYawCount(2) > 0 Then
+                If SpecialFCFlagsCount(2) > 0 Then
                     If Not FoundErrors Then
                         txtStats.Text &= "Errors / warnings:"
                     End If
-                    txtStats.Text &= vbNewLine & "FC-Flag """ & FCFlagsStrings2(2) & """ (2) occured " & NAZE_ConfirmedYawCount(2) & " times!"
+                    txtStats.Text &= vbNewLine & "FC-Flag """ & FCFlagsStrings2(2) & """ (2) occured " & SpecialFCFlagsCount(2) & " times!"
                     FoundErrors = True
                 End If
 
