@@ -84,11 +84,10 @@ Public Class GraphValues
     Public Sub btnDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefault.Click
         Dim ValuesDefault() As Integer = {}
         Dim FlagsDefault() As String = {}
-        Dim a As Boolean
+        Dim isDefault As Boolean
         Dim j As Integer
         Dim k As Integer
         Dim l As Integer
-        Dim m As Integer
 
         lwAvail.Items.Clear()
         lwSel.Items.Clear()
@@ -121,7 +120,7 @@ Public Class GraphValues
                 FlagsDefault = {"Start", "Motor Run", "Fly", "Free", "Manual Control", "Carefree", "Alt Hold", "Position Hold", "Coming Home", "Target Reached", "GPS OK", "Calibrate", "Vario trim up", "Vario trim down", "ErrorCode", "LowBat", "Failsafe", "Emerg. Landing", "Range Limit", "No Serial Link"}
         End Select
         ' Reset for every candidate, so each value is tested only against the defaults.
-        a = False
+        isDefault = False
         ClearItems()
         If Index < 10 Then
             For k = 0 To ValuesDefault.Length - 1
@@ -130,30 +129,30 @@ Public Class GraphValues
             For j = 0 To Main.GraphValuesNames.Length - 1
                 For Each z As String In ValuesDefault
                     If z = j Then
-                        a = True
+                        isDefault = True
                         Exit For
                     End If
                 Next
-                If Not a Then
+                If Not isDefault Then
                     lwAvail.Items.Add(j.ToString, Main.GraphValuesNames(j), j)
                 End If
-                a = False
+                isDefault = False
             Next
         Else
             For k = 0 To FlagsDefault.Length - 1
-                lwSel.Items.Add(FlagsDefault(k).ToString, FlagsDefault(k), 0).Text = FlagsDefault(k)
+                lwSel.Items.Add(FlagsDefault(k), FlagsDefault(k), 0).Text = FlagsDefault(k)
             Next
             For l = 0 To Main.GraphFlagsNames.Length - 1
                 For Each z As String In FlagsDefault
                     If z = Main.GraphFlagsNames(l) Then
-                        a = True
+                        isDefault = True
                         Exit For
                     End If
                 Next
-                If Not a Then
+                If Not isDefault Then
                     lwAvail.Items.Add(Main.GraphFlagsNames(l), Main.GraphFlagsNames(l), l)
                 End If
-                a = False
+                isDefault = False
             Next
         End If
     End Sub

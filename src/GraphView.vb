@@ -218,7 +218,7 @@ Public Class GraphView
                             If item.Name = 48 Then
                                 ' "0x" is swapped for the VB "&h" prefix so the implicit
                                 ' conversion reads the text as hexadecimal.
-                                v = CStr(Main.MKGPX.trk.trkseg.trkpt(i).ext.AnalogInputs(item.Name - 48)).Replace("0x", "&h")
+                                v = Main.MKGPX.trk.trkseg.trkpt(i).ext.AnalogInputs(item.Name - 48).Replace("0x", "&h")
                             Else
                                 v = Main.MKGPX.trk.trkseg.trkpt(i).ext.AnalogInputs(item.Name - 48)
                             End If
@@ -499,7 +499,7 @@ Public Class GraphView
                         d = Main.MKGPX.trk.trkseg.trkpt(i).ext.FC_I2C_ErrorCounter
                     Case 48 To 51
                         If item.Name = 48 Then
-                            d = CStr(Main.MKGPX.trk.trkseg.trkpt(i).ext.AnalogInputs(item.Name - 48)).Replace("0x", "&h")
+                            d = Main.MKGPX.trk.trkseg.trkpt(i).ext.AnalogInputs(item.Name - 48).Replace("0x", "&h")
                         Else
                             d = Main.MKGPX.trk.trkseg.trkpt(i).ext.AnalogInputs(item.Name - 48)
                         End If
@@ -811,7 +811,7 @@ Public Class GraphView
         If i > lastSeg Then i = lastSeg
         ' The 35 px (7*5) puts the marker at the graph's left edge in form coordinates, past the
         ' value ruler; the rest is the curve's x formula.
-        pTime.Left = CInt(CInt(7 * 5) + (i + xOffset - firstSeg) * (Tx / 10))
+        pTime.Left = CInt(7 * 5 + (i + xOffset - firstSeg) * (Tx / 10))
     End Sub
 
     Private Sub TimerUpdate_Tick(sender As System.Object, e As System.EventArgs) Handles TimerUpdate.Tick

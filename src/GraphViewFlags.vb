@@ -204,7 +204,7 @@ Public Class GraphViewFlags
             ' other brush, so the row keeps that color.
             br = Brushes.GreenYellow
             For i = firstSeg To lastSeg
-                Dim num As Integer
+                Dim row As Integer
                 Dim valtopaint As Double = 0
                 ok = False
                 ' Rows are matched by item Name here but by Text in the labels and in
@@ -216,7 +216,7 @@ Public Class GraphViewFlags
                         ' Every flag test requires all bits of the mask to be set. The log stores
                         ' "0x.." text, rewritten to VB "&H" so CInt parses it as hex. A value CInt
                         ' cannot parse throws and aborts the whole redraw.
-                        If CInt(Main.ErrorCodesBits(0)) = (CInt(Main.MKGPX.trk.trkseg.trkpt(i).ext.NCFlag.Replace("0x", "&H")) And Main.ErrorCodesBits(0)) Then ok = True
+                        If Main.ErrorCodesBits(0) = (CInt(Main.MKGPX.trk.trkseg.trkpt(i).ext.NCFlag.Replace("0x", "&H")) And Main.ErrorCodesBits(0)) Then ok = True
                     Case "Position Hold"
                         If (CInt(Main.MKGPX.trk.trkseg.trkpt(i).ext.NCFlag.Replace("0x", "&H")) And Main.ErrorCodesBits(1)) = Main.ErrorCodesBits(1) Then ok = True
                     Case "Coming Home"
@@ -233,7 +233,7 @@ Public Class GraphViewFlags
                         End If
                     Case "Target Reached"
                         If (CInt(Main.MKGPX.trk.trkseg.trkpt(i).ext.NCFlag.Replace("0x", "&H")) And Main.ErrorCodesBits(5)) = Main.ErrorCodesBits(5) Then ok = True
-                        num = lvi.Index
+                        row = lvi.Index
                     Case "Manual Control"
                         If (CInt(Main.MKGPX.trk.trkseg.trkpt(i).ext.NCFlag.Replace("0x", "&H")) And Main.ErrorCodesBits(6)) = Main.ErrorCodesBits(6) Then ok = True
                     Case "GPS OK"
@@ -285,12 +285,12 @@ Public Class GraphViewFlags
                         Continue For
                 End Select
 
-                num = lvi.Index
+                row = lvi.Index
 
                 Dim x0 As Integer = Tx * i - Tx * firstSeg
                 ' Row position follows the item's index in lwSel, the same order the labels are
                 ' drawn in.
-                Dim y0 As Double = (10 * num) + 1
+                Dim y0 As Double = (10 * row) + 1
                 rect = New Rectangle(x0, y0, Tx, 7)
                 If ok = True Then gGraph.FillRectangle(br, rect) Else gGraph.DrawRectangle(p, rect)
             Next

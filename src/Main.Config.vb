@@ -34,31 +34,31 @@ Partial Public Class Main
                 ' The first checked item wins, so the saved code is 0 to 5 in this menu order. The
                 ' Set block uses the same codes, so reordering one side alone restores the wrong
                 ' item.
-                If .QuadToolStripMenuItem.Checked Then settings(0) = CInt(0) Else If .QuadXToolStripMenuItem.Checked Then settings(0) = CInt(1) Else If .Y6ToolStripMenuItem.Checked Then settings(0) = CInt(2) Else If .HexaToolStripMenuItem.Checked Then settings(0) = CInt(3) Else If .OctoToolStripMenuItem.Checked Then settings(0) = CInt(4) Else If .CustomToolStripMenuItem.Checked Then settings(0) = CInt(5)
+                If .QuadToolStripMenuItem.Checked Then settings(0) = 0 Else If .QuadXToolStripMenuItem.Checked Then settings(0) = 1 Else If .Y6ToolStripMenuItem.Checked Then settings(0) = 2 Else If .HexaToolStripMenuItem.Checked Then settings(0) = 3 Else If .OctoToolStripMenuItem.Checked Then settings(0) = 4 Else If .CustomToolStripMenuItem.Checked Then settings(0) = 5
 
                 If .FullToolStripMenuItem.Checked Then
-                    settings(1) = CInt(0)
+                    settings(1) = 0
                 ElseIf .NoneToolStripMenuItem.Checked Then
-                    settings(1) = CInt(1)
+                    settings(1) = 1
                 ElseIf .PaintToolStripMenuItem.Checked Then
-                    settings(1) = CInt(2)
+                    settings(1) = 2
                 ElseIf .TrailToolStripMenuItem.Checked Then
-                    settings(1) = CInt(3)
+                    settings(1) = 3
                 End If
 
                 ' SelectedIndex is -1 when nothing is selected, and that value is stored as is.
-                settings(2) = CInt(.tscbTrailLength.SelectedIndex)
+                settings(2) = .tscbTrailLength.SelectedIndex
 
                 If .HybrideToolStripMenuItem.Checked Then
-                    settings(3) = CInt(0)
+                    settings(3) = 0
                 ElseIf .SatToolStripMenuItem.Checked Then
-                    settings(3) = CInt(1)
+                    settings(3) = 1
                 ElseIf .MapToolStripMenuItem.Checked Then
-                    settings(3) = CInt(2)
+                    settings(3) = 2
                 ElseIf .TerrainToolStripMenuItem.Checked Then
-                    settings(3) = CInt(3)
+                    settings(3) = 3
                 ElseIf .NoMapToolStripMenuItem.Checked Then
-                    settings(3) = CInt(4)
+                    settings(3) = 4
                 End If
 
                 settings(4) = CStr(Map.zoom)
@@ -156,9 +156,9 @@ Partial Public Class Main
     ''' such a file every grid value, the default graph values and a visible map path are used.
     ''' </summary>
     Private Sub LoadConfig(ByVal Setting As Integer, ByVal File As String)
-        Dim sFncLetter As String = "_" & (Setting + 1)
-        If Setting = 0 Then sFncLetter = ""
-        If File = "" Then File = Application.StartupPath & "\MK_GPXTool" & sFncLetter & ".ini"
+        Dim sFileSuffix As String = "_" & (Setting + 1)
+        If Setting = 0 Then sFileSuffix = ""
+        If File = "" Then File = Application.StartupPath & "\MK_GPXTool" & sFileSuffix & ".ini"
         If Not IO.File.Exists(File) Then
             GridViewValues.lwAvail.Items.Clear()
             GridViewValues.lwSel.Items.Clear()

@@ -88,34 +88,34 @@ Partial Public Class Main
             ' The extension checks are case-sensitive, so "gps00042.gpx" gets a suffix instead.
             If Path.GetExtension(filename) = ".GPX" Then
                 If IsNumeric(filename.Replace("GPS", "").Replace(".GPX", "")) = True Then
-                    Dim num As Integer = CInt(filename.Replace("GPS", "").Replace(".GPX", ""))
+                    Dim logNumber As Integer = CInt(filename.Replace("GPS", "").Replace(".GPX", ""))
                     While True
-                        num += 1
-                        If File.Exists(fpath & "GPS" & Format(num, "00000") & ".GPX") = False Then Return "GPS" & Format(num, "00000") & ".GPX"
+                        logNumber += 1
+                        If File.Exists(fpath & "GPS" & Format(logNumber, "00000") & ".GPX") = False Then Return "GPS" & Format(logNumber, "00000") & ".GPX"
                     End While
                 End If
             ElseIf Path.GetExtension(filename) = ".KML" Then
                 If IsNumeric(filename.Replace("GPS", "").Replace(".KML", "")) = True Then
-                    Dim num As Integer = CInt(filename.Replace("GPS", "").Replace(".KML", ""))
+                    Dim logNumber As Integer = CInt(filename.Replace("GPS", "").Replace(".KML", ""))
                     While True
-                        num += 1
-                        If File.Exists(fpath & "GPS" & Format(num, "00000") & ".KML") = False Then Return "GPS" & Format(num, "00000") & ".KML"
+                        logNumber += 1
+                        If File.Exists(fpath & "GPS" & Format(logNumber, "00000") & ".KML") = False Then Return "GPS" & Format(logNumber, "00000") & ".KML"
                     End While
                 End If
             End If
         End If
         ' Any other name gets "_1", "_2", … until one is free: "track.GPX" becomes "track_1.GPX".
         If Path.GetExtension(filename) = ".GPX" Then
-            Dim num1 As Integer
+            Dim copyNumber As Integer
             While True
-                num1 += 1
-                If File.Exists(fpath & Path.GetFileNameWithoutExtension(filename) & "_" & num1 & ".GPX") = False Then Return Path.GetFileNameWithoutExtension(filename) & "_" & num1 & ".GPX"
+                copyNumber += 1
+                If File.Exists(fpath & Path.GetFileNameWithoutExtension(filename) & "_" & copyNumber & ".GPX") = False Then Return Path.GetFileNameWithoutExtension(filename) & "_" & copyNumber & ".GPX"
             End While
         Else
-            Dim num1 As Integer
+            Dim copyNumber As Integer
             While True
-                num1 += 1
-                If File.Exists(fpath & Path.GetFileNameWithoutExtension(filename) & "_" & num1 & Path.GetExtension(filename)) = False Then Return Path.GetFileNameWithoutExtension(filename) & "_" & num1 & Path.GetExtension(filename)
+                copyNumber += 1
+                If File.Exists(fpath & Path.GetFileNameWithoutExtension(filename) & "_" & copyNumber & Path.GetExtension(filename)) = False Then Return Path.GetFileNameWithoutExtension(filename) & "_" & copyNumber & Path.GetExtension(filename)
             End While
         End If
         Return Nothing

@@ -41,15 +41,14 @@ Partial Public Class Main
             ' Repeats until the path is non-empty and exists. Cancel leaves LogFiles as Nothing,
             ' so the following UpdateTVLog does nothing.
             Do Until path <> "" And System.IO.Directory.Exists(path)
-                Dim result As DialogResult = CType(MsgBox("Can not access or find directory:" & vbCrLf & FBDlog.SelectedPath, MsgBoxStyle.RetryCancel, "MK GPXTool error"), DialogResult)
-                If result = DialogResult.Cancel Then
+                If MsgBox("Can not access or find directory:" & vbCrLf & FBDlog.SelectedPath, MsgBoxStyle.RetryCancel, "MK GPXTool error") = MsgBoxResult.Cancel Then
                     TimerResetStatusText.Enabled = True
                     Exit Sub
                 End If
             Loop
             Dim di As New System.IO.DirectoryInfo(path)
             Dim subdirs() As System.IO.DirectoryInfo = di.GetDirectories("*.*")
-            Dim count As Long = 0
+            Dim count As Integer = 0
             For Each subdir As System.IO.DirectoryInfo In subdirs
                 ' Percentage of subfolders as a fraction of the total, e.g. 4 subfolders at position
                 ' 2 give 100 / 4 * 2 = 50.
@@ -57,19 +56,19 @@ Partial Public Class Main
                 ' Only a folder named like yyyyMMdd that contains a GPX subfolder is kept.
                 If System.IO.Directory.Exists(subdir.FullName & "\GPX") And IsDateDir(subdir.FullName) Then
                     'assume datadir
-                    ReDim Preserve LogFiles(CType(count, Integer))
-                    LogFiles(CInt(count)).dir = subdir.Name
+                    ReDim Preserve LogFiles(count)
+                    LogFiles(count).dir = subdir.Name
                     'check now for GPX files
                     Dim MyFiles() As String = System.IO.Directory.GetFiles(subdir.FullName & "\GPX", "*.GPX")
                     ' An empty GPX folder keeps one placeholder entry so its day still shows in
                     ' the tree.
                     If MyFiles.Length = 0 Then
-                        ReDim LogFiles(CInt(count)).logfile(0)
-                        LogFiles(CInt(count)).logfile(0) = "No GPX files found!"
+                        ReDim LogFiles(count).logfile(0)
+                        LogFiles(count).logfile(0) = "No GPX files found!"
                     Else
-                        ReDim LogFiles(CInt(count)).logfile(MyFiles.Length - 1)
+                        ReDim LogFiles(count).logfile(MyFiles.Length - 1)
                         For i As Integer = 0 To MyFiles.Length - 1
-                            LogFiles(CInt(count)).logfile(i) = MyFiles(i)
+                            LogFiles(count).logfile(i) = MyFiles(i)
                         Next
                     End If
                     count += 1
@@ -153,7 +152,7 @@ Partial Public Class Main
             added = True
             Dim d As String = LogFiles(idir).dir.Substring(6, 2)
             ' The folder name passed IsDateDir, so these parts form a valid date.
-            Dim dte As New Date(CType(dt, Integer), CType(mt, Integer), CType(d, Integer))
+            Dim dte As New Date(CInt(dt), CInt(mt), CInt(d))
 
             tNode.Nodes.Add(LogFiles(idir).dir, dte.ToShortDateString, 1, 1)
             For ilog As Integer = 0 To LogFiles(idir).logfile.Length - 1
@@ -177,7 +176,7 @@ Partial Public Class Main
         Dim yr As Integer = 9999
         For idir = 0 To LogFiles.Length - 1
             Dim dt As String = LogFiles(idir).dir.Substring(0, 4)
-            If dt < yr Then yr = CType(dt, Integer)
+            If dt < yr Then yr = CInt(dt)
         Next
         Return CStr(yr)
     End Function

@@ -36,8 +36,8 @@ Partial Public Class Main
     ''' </summary>
     Private Sub SaveConfig(ByVal Setting As Integer)
         Dim fs As FileStream = Nothing
-        Dim sFncLetter As String = "_" & (Setting + 1)
-        If Setting = 0 Then sFncLetter = ""
+        Dim sFileSuffix As String = "_" & (Setting + 1)
+        If Setting = 0 Then sFileSuffix = ""
         Dim sw As StreamWriter = Nothing
         Try
             fs = New FileStream(Application.StartupPath & "\MK_GPXTool.save", FileMode.Create, FileAccess.Write)
@@ -69,56 +69,56 @@ Partial Public Class Main
             sw.WriteLine("MKCourseSettings=" & config.Substring(0, config.Length - 1))
 
             sw.WriteLine("MKPlayerWindowX/Y/VIS=" & MKPlayerPos.X & "," & MKPlayerPos.Y & "," & Player.Visible + 1)
-            Dim sRecent As String
+            Dim sValues As String
             For i As Integer = 0 To 9
                 ' Index 10 of MKGraphPos, MKGraphSiz and _graphValues belongs to the status flags
                 ' window, so these arrays need at least 11 entries.
                 sw.WriteLine("MKGraphWindow" & i + 1 & "X/Y/W/H/VIS/SMOOTH=" & MKGraphPos(i).X & "," & MKGraphPos(i).Y & "," & MKGraphSiz(i).Width & "," & MKGraphSiz(i).Height & "," & _graphView(i).Visible + 1 & "," & _graphValues(i).cbSmoothing.Checked + 1)
                 sw.Write("MKGraphValues" & i + 1 & "=")
-                sRecent = ""
+                sValues = ""
                 If Not _graphValues(i) Is Nothing Then
                     If _graphValues(i).lwSel.Items.Count > 0 Then
                         For j As Integer = 0 To _graphValues(i).lwSel.Items.Count - 1
-                            sRecent = sRecent & _graphValues(i).lwSel.Items(j).Name & ","
+                            sValues = sValues & _graphValues(i).lwSel.Items(j).Name & ","
                         Next
-                        sw.WriteLine(sRecent.Substring(0, sRecent.Length - 1))
+                        sw.WriteLine(sValues.Substring(0, sValues.Length - 1))
                     Else
                         sw.WriteLine()
                     End If
                 Else
-                    sw.WriteLine(sRecent)
+                    sw.WriteLine(sValues)
                 End If
             Next
 
-            sRecent = ""
+            sValues = ""
             sw.Write("MKGraphNames=")
             For j As Integer = 0 To 9
                 If Not _graphView(j) Is Nothing Then
                     ' Commas inside names become "§§" so the line always keeps ten comma-separated
                     ' fields. An empty slot gives an empty field.
-                    sRecent = sRecent & _graphView(j).GVName.Replace(",", "§§") & ","
+                    sValues = sValues & _graphView(j).GVName.Replace(",", "§§") & ","
                 Else
-                    sRecent = sRecent & ","
+                    sValues = sValues & ","
                 End If
             Next
-            sw.WriteLine(sRecent.Substring(0, sRecent.Length - 1))
+            sw.WriteLine(sValues.Substring(0, sValues.Length - 1))
 
             sw.WriteLine("MKGraphFlagsWindowX/Y/W/H/VIS=" & MKGraphPos(10).X & "," & MKGraphPos(10).Y & "," & MKGraphSiz(10).Width & "," & MKGraphSiz(10).Height & "," & GraphViewFlags.Visible + 1)
             sw.Write("MKGraphFlagsValues=")
-            sRecent = ""
+            sValues = ""
             If Not _graphValues(10) Is Nothing Then
                 If _graphValues(10).lwSel.Items.Count > 0 Then
                     For j As Integer = 0 To _graphValues(10).lwSel.Items.Count - 1
                         ' The flags list stores the item Text, while the other lists store the
                         ' item Name.
-                        sRecent = sRecent & _graphValues(10).lwSel.Items(j).Text & ","
+                        sValues = sValues & _graphValues(10).lwSel.Items(j).Text & ","
                     Next
-                    sw.WriteLine(sRecent.Substring(0, sRecent.Length - 1))
+                    sw.WriteLine(sValues.Substring(0, sValues.Length - 1))
                 Else
                     sw.WriteLine()
                 End If
             Else
-                sw.WriteLine(sRecent)
+                sw.WriteLine(sValues)
             End If
             sw.WriteLine("UNIT(0=RAW/1=METRIC/2=INCH)=" & UNIT)
             ' These two values are written as True/False text, not in the 0/1 form used by VIS.
@@ -127,8 +127,8 @@ Partial Public Class Main
             sw.Close()
             fs.Close()
             ' Rename fails when the target exists, so the old .ini has to be deleted first.
-            If IO.File.Exists(Application.StartupPath & "\MK_GPXTool" & sFncLetter & ".ini") Then Kill(Application.StartupPath & "\MK_GPXTool" & sFncLetter & ".ini")
-            Rename(Application.StartupPath & "\MK_GPXTool.save", Application.StartupPath & "\MK_GPXTool" & sFncLetter & ".ini")
+            If IO.File.Exists(Application.StartupPath & "\MK_GPXTool" & sFileSuffix & ".ini") Then Kill(Application.StartupPath & "\MK_GPXTool" & sFileSuffix & ".ini")
+            Rename(Application.StartupPath & "\MK_GPXTool.save", Application.StartupPath & "\MK_GPXTool" & sFileSuffix & ".ini")
         Catch ex As Exception
             If Not sw Is Nothing Then sw.Close()
             If Not fs Is Nothing Then fs.Close()
@@ -381,7 +381,6 @@ Partial Public Class Main
                 Exit Sub
             End If
             Dim Moved As Boolean = False
-            Dim LogDir As _LOGDIR
             Dim tLogs As Integer
             For i As Integer = 0 To LogFiles.Length - 1
                 ' tLogs adds up the log files in every folder found on the card, so the prompt can
@@ -390,8 +389,7 @@ Partial Public Class Main
             Next
             'Asks user if he wants to move them
             AutoMoveLogs.lblText.Text = tLogs & " new log(s) in " & LogFiles.Length & " dirs found in drive " & Drive & vbNewLine & "Do you want me to move them to your Log-Directory?"
-            Dim tResult As DialogResult = AutoMoveLogs.ShowDialog(Me)
-            If tResult = Windows.Forms.DialogResult.Yes Then
+            If AutoMoveLogs.ShowDialog(Me) = Windows.Forms.DialogResult.Yes Then
                 Application.DoEvents()
                 UseWaitCursor = True
                 TimerResetStatusText.Enabled = False
@@ -406,7 +404,7 @@ Partial Public Class Main
                     tsPb.Maximum = 100
                     tsPb.Value = 0
                     'Delete them from detected Drive
-                    For Each LogDir In LogFiles
+                    For Each LogDir As _LOGDIR In LogFiles
                         Directory.Delete(Drive & "\log\" & LogDir.dir, True)
                         ' Setting Value above Maximum throws, so the bar wraps to 0 after 99 and
                         ' does not count the real total.
@@ -440,11 +438,11 @@ Partial Public Class Main
                 System.IO.Directory.CreateDirectory(dst)
             End If
 
-            Dim FileSystemEntry() As String = System.IO.Directory.GetFileSystemEntries(src)
+            Dim FileSystemEntries() As String = System.IO.Directory.GetFileSystemEntries(src)
             ' The bar restarts for every folder level, recursive calls included.
             tsPb.Value = 0
 
-            For Each Entry As String In FileSystemEntry
+            For Each Entry As String In FileSystemEntries
                 Dim newdst As String
                 If System.IO.Directory.Exists(Entry) Then
                     ' A subfolder that fails fails the whole copy, so nothing is deleted.
@@ -453,7 +451,7 @@ Partial Public Class Main
                     ' On a name clash GetNextFileName chooses another name and only its file name
                     ' part is used. Otherwise newdst is Entry, which keeps the source file name.
                     If System.IO.File.Exists(dst + System.IO.Path.GetFileName(Entry)) Then
-                        newdst = (GetNextFileName(dst, System.IO.Path.GetFileName(Entry)))
+                        newdst = GetNextFileName(dst, System.IO.Path.GetFileName(Entry))
                     Else
                         newdst = Entry
                     End If

@@ -151,18 +151,18 @@ Partial Public Class Main
             gfsTrack = New FileStream(file, FileMode.Open, FileAccess.Read, FileShare.Read)
             Dim gtrTrack As New StreamReader(gfsTrack, System.Text.Encoding.UTF8)
             Dim zeile As String = ""
-            Dim u As Boolean = False
+            Dim timeFound As Boolean = False
             ' Only the first 21 lines are searched, and the time line must begin with "<time>"
             ' with no leading whitespace.
             For l As Integer = 0 To 20
                 ' At end of file the previous line is kept and tested again.
                 If Not gtrTrack.EndOfStream Then zeile = gtrTrack.ReadLine()
                 If zeile.StartsWith("<time>") = True Then
-                    u = True
+                    timeFound = True
                     Exit For
                 End If
             Next
-            If u = False Then
+            If timeFound = False Then
                 Return Nothing
             End If
             zeile = zeile.Replace("<time>", "").Replace("</time>", "")

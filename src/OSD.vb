@@ -96,7 +96,7 @@ Public Class OSD
         ' The last digit of the heading times 8 gives the pixel offset inside the current 10°
         ' step, because the tape moves 8 px per degree. Example: dir 47 gives vDir 56.
         Dim vDir As Integer = CInt(dir.ToString.Substring(dir.ToString.Length - 1) * 8)
-        Dim tmp As String = ""
+        Dim tickLabel As String = ""
         ' Ticks every 20 px are shown only inside the window between x 180 and 460. Every 80 px
         ' (10°) a long tick gets a label.
         For i = 100 To 540 Step 20
@@ -106,27 +106,27 @@ Public Class OSD
                     ' The tick at i = 320 gets dir rounded down to ten, and each further 80 px
                     ' adds 10°. Example: dir 47 puts the 40 label at x 264, and 47° lands at
                     ' screen centre x 320.
-                    tmp = dir - vDir / 8 - (400 - i / 8)
-                    If tmp >= 360 Then tmp = tmp - 360
-                    If tmp <= -370 Then tmp = tmp + 360
-                    If tmp < 0 Then tmp = tmp + 360
-                    Select Case tmp
+                    tickLabel = dir - vDir / 8 - (400 - i / 8)
+                    If tickLabel >= 360 Then tickLabel = tickLabel - 360
+                    If tickLabel <= -370 Then tickLabel = tickLabel + 360
+                    If tickLabel < 0 Then tickLabel = tickLabel + 360
+                    Select Case tickLabel
                         Case 0
-                            tmp = "N"
+                            tickLabel = "N"
                         Case 90
-                            tmp = "E"
+                            tickLabel = "E"
                         Case 180
-                            tmp = "S"
+                            tickLabel = "S"
                         Case 270
-                            tmp = "W"
+                            tickLabel = "W"
                     End Select
 
                     ' Numbers are centred using about 14 px per character. Single compass letters
                     ' get a fixed 10 px shift.
-                    If tmp.Length > 1 Then
-                        DrawString(tmp, i - vDir - (tmp.Length * 14 \ 2), 14)
+                    If tickLabel.Length > 1 Then
+                        DrawString(tickLabel, i - vDir - (tickLabel.Length * 14 \ 2), 14)
                     Else
-                        DrawString(tmp, i - vDir - 10, 14)
+                        DrawString(tickLabel, i - vDir - 10, 14)
                     End If
                 Else
                     g.DrawLine(whitepen, i - vDir, 0, i - vDir, 6)

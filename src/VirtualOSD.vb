@@ -51,9 +51,7 @@ Public Class VirtualOSD
     End Sub
 
     Private Sub tsbOpenVideo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbOpenVideo.Click
-        Dim dres As DialogResult
-        dres = OpenFileDialog1.ShowDialog(Me)
-        If dres = Windows.Forms.DialogResult.Cancel Then Exit Sub
+        If OpenFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then Exit Sub
         If tsbPlay.Text = "Pause" Then tsbStop_Click(Me, Nothing)
         AxWMP.currentPlaylist.clear()
         ' A newly opened file must be loaded through URL on the next Play rather than replayed
