@@ -22,14 +22,14 @@ Public Class GraphViewFlags
         AddHandler pbGraph.MouseDown, AddressOf pbGraph_MouseDown
     End Sub
 
-    Private Sub GraphView_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub GraphViewFlags_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Only a close by the user is turned into hiding; the program's exit or a shutdown goes on.
         If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         'Don't close window, just hide it
         e.Cancel = True
         Me.Visible = False
     End Sub
-    Private Sub GraphView_Move(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Move
+    Private Sub GraphViewFlags_Move(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Move
         ' A minimized window reports an off-screen location, so it is not stored.
         If Me.WindowState = FormWindowState.Minimized Then Exit Sub
         'Update position data
@@ -37,7 +37,7 @@ Public Class GraphViewFlags
         Main.MKGraphSiz(Index) = Me.Size
     End Sub
 
-    Private Sub GraphView_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub GraphViewFlags_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         'Update position data
         If Me.Visible = True And Me.WindowState <> FormWindowState.Minimized Then
             'Update position data

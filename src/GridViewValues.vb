@@ -33,7 +33,7 @@ Public Class GridViewValues
         Next
     End Sub
 
-    Private Sub GridViewRows_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub GridViewValues_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Only a close by the user is turned into hiding; the program's exit or a shutdown goes on.
         If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         ' Cancelling keeps the form alive and only hides it, so both lists keep the user's choice

@@ -121,7 +121,7 @@ Public Class Map
             paramMapStyle = "hybrid"
         End If
 
-        ' Course_SizeChanged compares against this size to decide whether a resize needs a new
+        ' Map_SizeChanged compares against this size to decide whether a resize needs a new
         ' map.
         lastsize = pbCourse.Size
 
@@ -149,7 +149,7 @@ Public Class Map
 
     End Sub
 
-    Private Sub Course_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Map_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Only a close by the user is turned into hiding; the program's exit or a shutdown goes on.
         If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         ' The form is hidden rather than closed, so the same instance and its state stay in use.
@@ -157,7 +157,7 @@ Public Class Map
         Visible = False 'and hide instead
     End Sub
 
-    Private Sub Course_ResizeMove(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
+    Private Sub Map_ResizeMove(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
         TimerResize.Enabled = False
         ' Location and size are saved only when not minimized, since a minimized form does not
         ' report its normal bounds.
@@ -219,7 +219,7 @@ Public Class Map
     End Function
 
 
-    Private Sub Course_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Map_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The "Auto" entry is added disabled; entries 1 to 20 set a fixed zoom.
         tsbZoom.DropDownItems.Add("Auto", Nothing, AddressOf ZoomMap).Enabled = False
@@ -375,9 +375,9 @@ Public Class Map
             ' raised by the shortfall; example: active 2, trail 5 gives 8. Afterwards trailLength
             ' only selects trail drawing (non-zero); the drawn length comes from indexcount and
             ' tscbTrailLength.
-            Dim [rem] As Integer = Main.SyncTime(Me) - trailLength
-            If [rem] < 0 Then 'does we get below beginning of GPX Track?
-                trailLength = trailLength - [rem]
+            Dim trailStart As Integer = Main.SyncTime(Me) - trailLength
+            If trailStart < 0 Then 'does we get below beginning of GPX Track?
+                trailLength = trailLength - trailStart
             End If
         Else
             ' The first segment after a reset is a zero-length line at the current point.
@@ -1082,7 +1082,7 @@ Public Class Map
         UpdateMap()
     End Sub
 
-    Private Sub Course_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub Map_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         ' The centre is remembered while minimized.
         If WindowState = FormWindowState.Minimized Then
             lastavglat = avgLat
@@ -1104,11 +1104,11 @@ Public Class Map
     End Sub
 
     Private Sub tsbOpenInBrowser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbOpenInBrowser.Click
-        Dim avgLat As String = Main.MKGPX.trk.trkseg.trkpt(Main.SyncTime(Me)).lat
+        Dim lat As String = Main.MKGPX.trk.trkseg.trkpt(Main.SyncTime(Me)).lat
         ' The raw track point text is used here; only its last character and "+" are removed.
-        avgLat = avgLat.Substring(0, avgLat.Length - 1).Replace("+", "")
-        Dim avgLon As String = Main.MKGPX.trk.trkseg.trkpt(Main.SyncTime(Me)).lon
-        avgLon = avgLon.Substring(0, avgLon.Length - 1).Replace("+", "")
+        lat = lat.Substring(0, lat.Length - 1).Replace("+", "")
+        Dim lon As String = Main.MKGPX.trk.trkseg.trkpt(Main.SyncTime(Me)).lon
+        lon = lon.Substring(0, lon.Length - 1).Replace("+", "")
 
         Try
             Dim paramMapStyle As String
@@ -1125,7 +1125,7 @@ Public Class Map
 
             ' Style codes are k, m, p and h. In no-map mode paramMapStyle stays Nothing and "&t="
             ' is empty. Errors from starting the browser are ignored.
-            Process.Start("http://maps.google.ch/maps?f=q&source=s_q&hl=de&geocode=&q=" & avgLat & "," & avgLon & "&z=" & zoom & "&t=" & paramMapStyle)
+            Process.Start("http://maps.google.ch/maps?f=q&source=s_q&hl=de&geocode=&q=" & lat & "," & lon & "&z=" & zoom & "&t=" & paramMapStyle)
         Catch ex As Exception
         End Try
     End Sub

@@ -33,7 +33,7 @@ Public Class OSDSync
         lblSyncDiff.Text = "Sync difference: " & (VirtualOSD.endSync - VirtualOSD.startSync)
     End Sub
 
-    Private Sub ButtonSeekMinus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSeekMinus.Click
+    Private Sub btnSeekMinus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSeekMinus.Click
         ' Seeking is skipped while the play button reads "Pause" or no media is loaded.
         If VirtualOSD.tsbPlay.Text = "Pause" Or VirtualOSD.AxWMP.currentMedia Is Nothing Then
         Else
@@ -43,7 +43,7 @@ Public Class OSDSync
         End If
     End Sub
 
-    Private Sub ButtonSeekPlus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSeekPlus.Click
+    Private Sub btnSeekPlus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSeekPlus.Click
         If VirtualOSD.tsbPlay.Text = "Pause" Or VirtualOSD.AxWMP.currentMedia Is Nothing Then
         Else
             ' Moves forward 0.05 s only while the result stays below the media duration.
